@@ -1,8 +1,8 @@
 Imports System
 Imports System.String
 Imports System.Math
-Imports NorleNix.Common
-Imports NorleNix.Mod_HTTP
+Imports SmartGen.Common
+Imports SmartGen.Mod_HTTP
 Imports System.Windows.Forms
 
 ''' <summary>

@@ -1,6 +1,6 @@
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
-using NorleNix;
+using SmartGen;
 using System;
 using System.Drawing;
 using System.Windows.Forms;
@@ -42,7 +42,7 @@ namespace HGM9X00
                     {
                         // ReadContrName stays set while a WriteJZData command is pending, so the
                         // module info is read again on every tick until that write finishes.
-                        if (Common.ComCmd.WriteJZData == false)
+                        if (Common.ComCmd.WriteJZData == 0)
                         {
                             Common.ReadContrName = false;
                         }
@@ -649,7 +649,7 @@ namespace HGM9X00
                 }
                 // The write is refused if this check of the model, version and words 173 to 175
                 // fails. The progress bar is left as it was.
-                if (!NorleNix.SharedFun.PDVer_Date(Define.CurrentMonitorModuleName, Define.RealTimeData[171], Define.RealTimeData[173], Define.RealTimeData[174], Define.RealTimeData[175]))
+                if (!SmartGen.SharedFun.PDVer_Date(Define.CurrentMonitorModuleName, Define.RealTimeData[171], Define.RealTimeData[173], Define.RealTimeData[174], Define.RealTimeData[175]))
                 {
                     return;
                 }

@@ -1,5 +1,5 @@
-Imports NorleNix.Module_Custom
-Imports NorleNix.Function_Comm_USB
+Imports SmartGen.Module_Custom
+Imports SmartGen.Function_Comm_USB
 
 Module GSM
     ''' <summary>

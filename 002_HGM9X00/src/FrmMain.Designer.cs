@@ -1,0 +1,147 @@
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace HGM9X00
+{
+    public partial class FrmMain
+    {
+        private System.ComponentModel.IContainer components;
+        private MenuStrip MenuStrip1;
+        private ToolStripMenuItem 文件FToolStripMenuItem;
+        private ToolStripMenuItem 新建NToolStripMenuItem;
+        private ToolStripMenuItem HGM6100NToolStripMenuItem;
+        private ToolStripMenuItem HGM6120TDToolStripMenuItem;
+        private ToolStripMenuItem 打开OToolStripMenuItem;
+        private ToolStripMenuItem 保存SToolStripMenuItem;
+        private ToolStripMenuItem 转换ToolStripMenuItem;
+        private ToolStripMenuItem 打开dat文件ToolStripMenuItem;
+        private ToolStripMenuItem 打印PToolStripMenuItem;
+        private ToolStripMenuItem 退出XToolStripMenuItem;
+        private ToolStripMenuItem 通讯CToolStripMenuItem;
+        private ToolStripMenuItem 读取配置RToolStripMenuItem;
+        private ToolStripMenuItem 写入配置WToolStripMenuItem;
+        private ToolStripMenuItem 停止位ToolStripMenuItem;
+        private ToolStripMenuItem ToolStripMenuItem5;
+        private ToolStripMenuItem ToolStripMenuItem6;
+        private ToolStripMenuItem 系统工具TToolStripMenuItem;
+        private ToolStripMenuItem 帮助HToolStripMenuItem;
+        private ToolStripMenuItem 帮助内容ToolStripMenuItem;
+        private ToolStripMenuItem ContentsToolStripMenuItem;
+        private ToolStrip ToolStrip1;
+        private ToolStripButton TLSBtn_ReadConfig;
+        private ToolStripButton TLSBtn_WriteConfig;
+        private ToolStripButton TLSBtnCancel;
+        private ToolStripButton ToolStripButton7;
+        private ToolStripLabel ToolStripLabel4;
+        private ToolStripTextBox ToolStripTextBox4;
+        private IpAddr IpAddr1;
+        private StatusStrip StatusStrip1;
+        private ToolStripStatusLabel ToolStripStatusLabel2;
+        private ToolStripProgressBar ToolStripProgressBar1;
+        private ToolStripStatusLabel ToolStripStatusLabel4;
+        private ToolStripProgressBar ToolStripProgressBar2;
+        private ToolStripStatusLabel ToolStripStatusLabel6;
+        private TreeView TreeView1;
+        private Label TopLable;
+        private Timer TmrMain;
+        private int sumCount;
+        private System.Timers.Timer _TimerLoop;
+        private bool TimerLoop_Flag;
+        private Form tempWarnfr;
+
+        private void InitializeComponent()
+        {
+            components = new System.ComponentModel.Container();
+            MenuStrip1 = new MenuStrip();
+            文件FToolStripMenuItem = new ToolStripMenuItem();
+            新建NToolStripMenuItem = new ToolStripMenuItem();
+            HGM6100NToolStripMenuItem = new ToolStripMenuItem("HGM6120T");
+            HGM6120TDToolStripMenuItem = new ToolStripMenuItem("HGM6120TD");
+            打开OToolStripMenuItem = new ToolStripMenuItem();
+            保存SToolStripMenuItem = new ToolStripMenuItem();
+            转换ToolStripMenuItem = new ToolStripMenuItem();
+            打开dat文件ToolStripMenuItem = new ToolStripMenuItem { Visible = false };
+            打印PToolStripMenuItem = new ToolStripMenuItem { Visible = false };
+            退出XToolStripMenuItem = new ToolStripMenuItem();
+            通讯CToolStripMenuItem = new ToolStripMenuItem();
+            读取配置RToolStripMenuItem = new ToolStripMenuItem { Enabled = false };
+            写入配置WToolStripMenuItem = new ToolStripMenuItem { Enabled = false };
+            停止位ToolStripMenuItem = new ToolStripMenuItem();
+            ToolStripMenuItem5 = new ToolStripMenuItem("1") { Checked = true };
+            ToolStripMenuItem6 = new ToolStripMenuItem("2");
+            系统工具TToolStripMenuItem = new ToolStripMenuItem { Visible = false };
+            帮助HToolStripMenuItem = new ToolStripMenuItem();
+            帮助内容ToolStripMenuItem = new ToolStripMenuItem();
+            ContentsToolStripMenuItem = new ToolStripMenuItem();
+            ToolStrip1 = new ToolStrip();
+            TLSBtn_ReadConfig = new ToolStripButton { Enabled = false };
+            TLSBtn_WriteConfig = new ToolStripButton { Enabled = false };
+            TLSBtnCancel = new ToolStripButton { Visible = false };
+            ToolStripButton7 = new ToolStripButton();
+            ToolStripLabel4 = new ToolStripLabel { Visible = false };
+            ToolStripTextBox4 = new ToolStripTextBox { Visible = false };
+            IpAddr1 = new IpAddr();
+            StatusStrip1 = new StatusStrip();
+            ToolStripStatusLabel2 = new ToolStripStatusLabel { Tag = 0, ImageAlign = ContentAlignment.MiddleLeft };
+            ToolStripProgressBar1 = new ToolStripProgressBar { Visible = false };
+            ToolStripStatusLabel4 = new ToolStripStatusLabel { Visible = false };
+            ToolStripProgressBar2 = new ToolStripProgressBar { Visible = false };
+            ToolStripStatusLabel6 = new ToolStripStatusLabel { Visible = false };
+            TreeView1 = new TreeView();
+            TopLable = new Label();
+            TmrMain = new Timer(components);
+
+            MenuStrip1.Items.AddRange(new ToolStripItem[] { 文件FToolStripMenuItem, 通讯CToolStripMenuItem, 系统工具TToolStripMenuItem, 帮助HToolStripMenuItem });
+            文件FToolStripMenuItem.DropDownItems.AddRange(new ToolStripItem[] { 新建NToolStripMenuItem, 打开OToolStripMenuItem, 保存SToolStripMenuItem, 转换ToolStripMenuItem, 打开dat文件ToolStripMenuItem, 打印PToolStripMenuItem, 退出XToolStripMenuItem });
+            新建NToolStripMenuItem.DropDownItems.AddRange(new ToolStripItem[] { HGM6100NToolStripMenuItem, HGM6120TDToolStripMenuItem });
+            通讯CToolStripMenuItem.DropDownItems.AddRange(new ToolStripItem[] { 读取配置RToolStripMenuItem, 写入配置WToolStripMenuItem, 停止位ToolStripMenuItem });
+            停止位ToolStripMenuItem.DropDownItems.AddRange(new ToolStripItem[] { ToolStripMenuItem5, ToolStripMenuItem6 });
+            帮助HToolStripMenuItem.DropDownItems.AddRange(new ToolStripItem[] { 帮助内容ToolStripMenuItem, ContentsToolStripMenuItem });
+            ToolStrip1.Items.AddRange(new ToolStripItem[] { TLSBtn_ReadConfig, TLSBtn_WriteConfig, TLSBtnCancel, ToolStripButton7, ToolStripLabel4, ToolStripTextBox4 });
+            ToolStrip1.Padding = new Padding(0, 0, 0, 2);
+            StatusStrip1.Items.AddRange(new ToolStripItem[] { ToolStripStatusLabel2, ToolStripProgressBar1, ToolStripStatusLabel4, ToolStripProgressBar2, ToolStripStatusLabel6 });
+            TreeView1.Dock = DockStyle.Left;
+            TreeView1.Width = 220;
+            TreeView1.HideSelection = false;
+            TopLable.Dock = DockStyle.Top;
+            TopLable.Height = 24;
+            TopLable.TextAlign = ContentAlignment.MiddleLeft;
+            TopLable.Font = new Font(Font.FontFamily, 11f, FontStyle.Bold);
+            IpAddr1.Size = new Size(150, 22);
+            TmrMain.Interval = 100;
+
+            HGM6100NToolStripMenuItem.Click += HGM6100NToolStripMenuItem_Click;
+            HGM6120TDToolStripMenuItem.Click += HGM6120TDToolStripMenuItem_Click;
+            打开OToolStripMenuItem.Click += 打开OToolStripMenuItem_Click;
+            保存SToolStripMenuItem.Click += 保存SToolStripMenuItem_Click;
+            转换ToolStripMenuItem.Click += 转换ToolStripMenuItem_Click;
+            退出XToolStripMenuItem.Click += (s, e) => Close();
+            读取配置RToolStripMenuItem.Click += TLSBtn_ReadConfig_Click;
+            写入配置WToolStripMenuItem.Click += ToolStripButton8_Click;
+            ToolStripMenuItem5.Click += ToolStripMenuItem5_Click;
+            ToolStripMenuItem6.Click += ToolStripMenuItem6_Click;
+            帮助内容ToolStripMenuItem.Click += (s, e) => OpenHelp();
+            ContentsToolStripMenuItem.Click += ContentsToolStripMenuItem_Click;
+            TLSBtn_ReadConfig.Click += TLSBtn_ReadConfig_Click;
+            TLSBtn_WriteConfig.Click += ToolStripButton8_Click;
+            TLSBtnCancel.Click += TLSBtnCancel_Click;
+            ToolStripButton7.Click += ToolStripButton7_Click;
+            IpAddr1.Load += IpAddr1_Load;
+            TreeView1.AfterSelect += TreeView1_AfterSelect;
+            TmrMain.Tick += TmrMain_Tick;
+            Load += FrmMain_Load;
+
+            ClientSize = new Size(1024, 700);
+            IsMdiContainer = true;
+            MainMenuStrip = MenuStrip1;
+            Controls.Add(TopLable);
+            Controls.Add(TreeView1);
+            Controls.Add(StatusStrip1);
+            Controls.Add(ToolStrip1);
+            Controls.Add(MenuStrip1);
+            Controls.Add(IpAddr1);
+            IpAddr1.BringToFront();
+            StartPosition = FormStartPosition.CenterScreen;
+        }
+    }
+}

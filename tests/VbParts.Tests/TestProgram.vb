@@ -1,0 +1,27 @@
+Imports SmartGen
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+''' <summary>Joins a model to stand-in window parts as the main window does, and runs its cycle.</summary>
+Public Module TestProgram
+    Public Function NewModel(ByVal Name As String) As Common
+        Common.fr = New Form
+        Common.Frm_MDI = New Form With {.IsMdiContainer = True}
+        Common.TopLable = New Label
+        Common.ProgressBar = New ToolStripProgressBar
+        Common.BtnCancel = New ToolStripButton
+        Common.ComCmd.RConfig = False
+        Common.ComCmd.WConfig = False
+        Common.ComCmd.WriteJZData = 0
+        Common.ReadConfig_OK_Flag = False
+        If Name.EndsWith("TD") Then Return New HGM6120TD.HGM6120TD(Name)
+        Return New HGM6120.HGM6120(Name)
+    End Function
+
+    ''' <summary>Runs the model's cycle until Done holds (at most 60 steps); whether it did.</summary>
+    Public Function CycleUntil(ByVal Model As Common, ByVal Done As Func(Of Boolean)) As Boolean
+        For i As Integer = 1 To 60
+            Model.Main_Cycle()
+            If Done() Then Return True
+        Next
+        Return False
+    End Function
+End Module
