@@ -231,11 +231,10 @@ Public Class Common
         Dim rep() As Byte
         If ComStyle = pParaEnum.ETHERNET_CLIENT_MODBUS_RTU Then
             rep = Mod_HTTP.Exchange(req)
-            If rep Is Nothing Then Return False
         Else
             rep = SerialExchange(req, want)
         End If
-        Return (want = 0 AndAlso Not Com_Err) OrElse CheckReply(req, rep)
+        Return rep IsNot Nothing AndAlso (want = 0 OrElse CheckReply(req, rep))
     End Function
 
     Private Shared Function SerialExchange(ByVal req() As Byte, ByVal want As Integer) As Byte()

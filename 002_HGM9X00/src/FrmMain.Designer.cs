@@ -6,48 +6,57 @@ namespace HGM9X00
     public partial class FrmMain
     {
         private System.ComponentModel.IContainer components;
-        private MenuStrip MenuStrip1;
-        private ToolStripMenuItem 文件FToolStripMenuItem;
-        private ToolStripMenuItem 新建NToolStripMenuItem;
-        private ToolStripMenuItem HGM6100NToolStripMenuItem;
-        private ToolStripMenuItem HGM6120TDToolStripMenuItem;
-        private ToolStripMenuItem 打开OToolStripMenuItem;
-        private ToolStripMenuItem 保存SToolStripMenuItem;
-        private ToolStripMenuItem 转换ToolStripMenuItem;
-        private ToolStripMenuItem 打开dat文件ToolStripMenuItem;
-        private ToolStripMenuItem 打印PToolStripMenuItem;
-        private ToolStripMenuItem 退出XToolStripMenuItem;
-        private ToolStripMenuItem 通讯CToolStripMenuItem;
-        private ToolStripMenuItem 读取配置RToolStripMenuItem;
-        private ToolStripMenuItem 写入配置WToolStripMenuItem;
-        private ToolStripMenuItem 停止位ToolStripMenuItem;
-        private ToolStripMenuItem ToolStripMenuItem5;
-        private ToolStripMenuItem ToolStripMenuItem6;
-        private ToolStripMenuItem 系统工具TToolStripMenuItem;
-        private ToolStripMenuItem 帮助HToolStripMenuItem;
-        private ToolStripMenuItem 帮助内容ToolStripMenuItem;
-        private ToolStripMenuItem ContentsToolStripMenuItem;
-        private ToolStrip ToolStrip1;
-        private ToolStripButton TLSBtn_ReadConfig;
-        private ToolStripButton TLSBtn_WriteConfig;
-        private ToolStripButton TLSBtnCancel;
-        private ToolStripButton ToolStripButton7;
-        private ToolStripLabel ToolStripLabel4;
-        private ToolStripTextBox ToolStripTextBox4;
-        private IpAddr IpAddr1;
-        private StatusStrip StatusStrip1;
-        private ToolStripStatusLabel ToolStripStatusLabel2;
-        private ToolStripProgressBar ToolStripProgressBar1;
-        private ToolStripStatusLabel ToolStripStatusLabel4;
-        private ToolStripProgressBar ToolStripProgressBar2;
-        private ToolStripStatusLabel ToolStripStatusLabel6;
-        private TreeView TreeView1;
-        private Label TopLable;
-        private Timer TmrMain;
+        internal MenuStrip MenuStrip1;
+        internal ToolStripMenuItem 文件FToolStripMenuItem;
+        internal ToolStripMenuItem 新建NToolStripMenuItem;
+        internal ToolStripMenuItem HGM6100NToolStripMenuItem;
+        internal ToolStripMenuItem HGM6120TDToolStripMenuItem;
+        internal ToolStripMenuItem 打开OToolStripMenuItem;
+        internal ToolStripMenuItem 保存SToolStripMenuItem;
+        internal ToolStripMenuItem 转换ToolStripMenuItem;
+        internal ToolStripMenuItem 打开dat文件ToolStripMenuItem;
+        internal ToolStripMenuItem 打印PToolStripMenuItem;
+        internal ToolStripMenuItem 退出XToolStripMenuItem;
+        internal ToolStripMenuItem 通讯CToolStripMenuItem;
+        internal ToolStripMenuItem 读取配置RToolStripMenuItem;
+        internal ToolStripMenuItem 写入配置WToolStripMenuItem;
+        internal ToolStripMenuItem 停止位ToolStripMenuItem;
+        internal ToolStripMenuItem ToolStripMenuItem5;
+        internal ToolStripMenuItem ToolStripMenuItem6;
+        internal ToolStripMenuItem 系统工具TToolStripMenuItem;
+        internal ToolStripMenuItem 帮助HToolStripMenuItem;
+        internal ToolStripMenuItem 帮助内容ToolStripMenuItem;
+        internal ToolStripMenuItem ContentsToolStripMenuItem;
+        internal ToolStrip ToolStrip1;
+        internal ToolStripButton TLSBtn_ReadConfig;
+        internal ToolStripButton TLSBtn_WriteConfig;
+        internal ToolStripButton TLSBtnCancel;
+        internal ToolStripButton ToolStripButton7;
+        internal ToolStripLabel ToolStripLabel4;
+        internal ToolStripTextBox ToolStripTextBox4;
+        internal IpAddr IpAddr1;
+        internal StatusStrip StatusStrip1;
+        internal ToolStripStatusLabel ToolStripStatusLabel2;
+        internal ToolStripProgressBar ToolStripProgressBar1;
+        internal ToolStripStatusLabel ToolStripStatusLabel4;
+        internal ToolStripProgressBar ToolStripProgressBar2;
+        internal ToolStripStatusLabel ToolStripStatusLabel6;
+        internal TreeView TreeView1;
+        internal Label TopLable;
+        internal Timer TmrMain;
         private int sumCount;
         private System.Timers.Timer _TimerLoop;
         private bool TimerLoop_Flag;
         private Form tempWarnfr;
+
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && components != null)
+            {
+                components.Dispose();
+            }
+            base.Dispose(disposing);
+        }
 
         private void InitializeComponent()
         {

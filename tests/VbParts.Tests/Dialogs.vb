@@ -25,7 +25,7 @@ Public Class Dialogs
 
     Private Sub Tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Tmr.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-            If Not f.Modal OrElse f.DialogResult <> DialogResult.None Then Continue For
+            If Not f.Modal OrElse Not f.Visible Then Continue For
             Seen.Add(TextOf(f))
             For Each t As TextBox In Descendants(f).OfType(Of TextBox)
                 t.Text = Input

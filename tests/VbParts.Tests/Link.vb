@@ -8,6 +8,7 @@ Public Class Link
     Implements IDisposable
     Public ReadOnly Controller As Stubs.Controller
     Public Cloud As Stubs.CloudServer
+    Public ReadOnly PortName As String
     Private ReadOnly Socat As Process
     Private ReadOnly Port As FileStream
     Private Shared NextPort As Integer = 18880
@@ -30,7 +31,8 @@ Public Class Link
                                       End Sub) With {.IsBackground = True}
         t.Start()
         If Common.ComPort.IsOpen Then Common.ComPort.Close()
-        Common.ComPort.PortName = dir & "/a"
+        PortName = dir & "/a"
+        Common.ComPort.PortName = PortName
         Common.ComPort.ReadTimeout = 300
         Common.ComPort.Open()
         Common.ComStyle = 0

@@ -12,6 +12,8 @@ Public Module TestProgram
         Common.ComCmd.WConfig = False
         Common.ComCmd.WriteJZData = 0
         Common.ReadConfig_OK_Flag = False
+        HGM6120TD.Define_6100N_4G.ContrPassword = 318
+        HGM6100N_4G.Define_6100N_4G.ContrPassword = 318
         If Name.EndsWith("TD") Then Return New HGM6120TD.HGM6120TD(Name)
         Return New HGM6120.HGM6120(Name)
     End Function

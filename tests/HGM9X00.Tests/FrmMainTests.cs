@@ -1,0 +1,153 @@
+using System;
+using System.IO.Ports;
+using System.Windows.Forms;
+using Microsoft.Win32;
+using VbParts.Tests;
+using Xunit;
+
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
+namespace HGM9X00.Tests
+{
+    /// <summary>The main window from its start against the controller stand-in (J1, J2, J3/J4 refusals, J7, J18, J20, J22).</summary>
+    public class FrmMainTests
+    {
+        private static FrmMain Start(Link link, string model, string language = "0")
+        {
+            My.MySettings settings = My.MySettingsProperty.Settings;
+            settings.Model = model;
+            settings.Language = language;
+            settings.PortName = link.PortName;
+            settings.ComStyle = 0;
+            Define.FirstConnect = false;
+            Define.CurrentContr = null;
+            Define.CurrentMonitorModuleName = "";
+            SmartGen.Common.ComCmd.RConfig = false;
+            SmartGen.Common.ComCmd.WConfig = false;
+            FrmMain form = new FrmMain();
+            form.Show();
+            return form;
+        }
+
+        private static bool Until(Func<bool> done, int ms = 8000)
+        {
+            DateTime end = DateTime.Now.AddMilliseconds(ms);
+            while (!done() && DateTime.Now < end)
+            {
+                Application.DoEvents();
+                System.Threading.Thread.Sleep(10);
+            }
+            return done();
+        }
+
+        [Fact]
+        public void Start_ShowsTheConfiguredModelTreeAndConnects()
+        {
+            using (Link link = new Link("HGM6120TD"))
+            using (Dialogs d = new Dialogs { Answer = DialogResult.Cancel })
+            {
+                FrmMain form = Start(link, "HGM6120TD");
+                Assert.StartsWith("HGM6120TD  V", form.Text);
+                Assert.Equal("模块配置", form.TreeView1.Nodes[0].Text);
+                Assert.True(Until(() => form.ToolStripStatusLabel2.Text == "已连接 - HGM6120TD"));
+                Assert.True(form.TLSBtn_ReadConfig.Enabled);
+                Assert.True(Until(() => d.Seen.Contains("通讯已连接,是否读取配置?")));
+                form.Close();
+            }
+        }
+
+        [Fact]
+        public void NoController_ShowsNotConnectedAndDisablesReadWrite()
+        {
+            using (Link link = new Link("HGM6120TD"))
+            using (Dialogs d = new Dialogs())
+            {
+                link.Controller.Address = 9;
+                FrmMain form = Start(link, "HGM6120TD", "1");
+                Assert.True(Until(() => form.ToolStripStatusLabel2.Text == "Not connected"));
+                Assert.False(form.TLSBtn_WriteConfig.Enabled);
+                Assert.Equal(455, form.IpAddr1.Left);
+                form.Close();
+            }
+        }
+
+        [Fact]
+        public void ReadConfiguration_SwitchesToTheDetectedTModel()
+        {
+            using (Link link = new Link("HGM6120T"))
+            using (Dialogs d = new Dialogs { Answer = DialogResult.Cancel })
+            {
+                link.Controller.Registers[1000] = 42;
+                FrmMain form = Start(link, "HGM6120TD");
+                Assert.True(Until(() => form.TLSBtn_ReadConfig.Enabled));
+                d.Answer = DialogResult.OK;
+                form.TLSBtn_ReadConfig.PerformClick();
+                Assert.IsType<HGM6120.HGM6120>(Define.CurrentContr);
+                Assert.StartsWith("HGM6120T  V", form.Text);
+                Assert.True(Until(() => d.Seen.Contains("读取配置完成")));
+                Assert.Equal(42, HGM6100N_4G.Define_6100N_4G.BigConfig_1000.ConfigList[0].IndataValue);
+                form.Close();
+            }
+        }
+
+        [Fact]
+        public void WriteConfiguration_RefusesAnotherModelAndACancelledWarning()
+        {
+            using (Link link = new Link("HGM6120T"))
+            using (Dialogs d = new Dialogs { Answer = DialogResult.Cancel })
+            {
+                FrmMain form = Start(link, "HGM6120TD");
+                Assert.True(Until(() => form.TLSBtn_WriteConfig.Enabled));
+                form.TLSBtn_WriteConfig.PerformClick();
+                Assert.Contains("请选择正确的控制器型号", d.Seen);
+                Assert.False(SmartGen.Common.ComCmd.WConfig);
+                form.Close();
+            }
+            using (Link link = new Link("HGM6120TD"))
+            using (Dialogs d = new Dialogs { Answer = DialogResult.Cancel })
+            {
+                FrmMain form = Start(link, "HGM6120TD");
+                Assert.True(Until(() => form.TLSBtn_WriteConfig.Enabled));
+                form.TLSBtn_WriteConfig.PerformClick();
+                Assert.False(SmartGen.Common.ComCmd.WConfig);
+                d.Answer = DialogResult.OK;
+                form.TLSBtn_WriteConfig.PerformClick();
+                Assert.True(Until(() => d.Seen.Contains("模块配置写入完成")));
+                form.Close();
+            }
+        }
+
+        [Fact]
+        public void MenusStopBitsNewConfigurationAndCloudPlatform()
+        {
+            using (Link link = new Link("HGM6120TD"))
+            using (Dialogs d = new Dialogs { Answer = DialogResult.Cancel })
+            {
+                FrmMain form = Start(link, "HGM6120TD");
+                form.ToolStripMenuItem6.PerformClick();
+                Assert.Equal(StopBits.Two, Define.COM.StopBits);
+                Assert.True(form.ToolStripMenuItem6.Checked && !form.ToolStripMenuItem5.Checked);
+                form.ToolStripMenuItem5.PerformClick();
+                Assert.Equal(StopBits.One, Define.COM.StopBits);
+
+                d.Answer = DialogResult.OK;
+                form.HGM6100NToolStripMenuItem.PerformClick();
+                Assert.IsType<HGM6120.HGM6120>(Define.CurrentContr);
+                Assert.StartsWith("HGM6120T  V", form.Text);
+                Assert.False(form.TreeView1.Nodes[0].Nodes.ContainsKey("Mains"));
+                form.HGM6120TDToolStripMenuItem.PerformClick();
+                Assert.IsType<HGM6120TD.HGM6120TD>(Define.CurrentContr);
+                Assert.True(form.TreeView1.Nodes[0].Nodes.ContainsKey("Mains"));
+
+                form.ContentsToolStripMenuItem.PerformClick();
+                Assert.True(My.MySettingsProperty.Settings.CloudSet);
+                Assert.Contains("设置成功", d.Seen);
+                using (RegistryKey key = Registry.CurrentUser.OpenSubKey(Common.CloudKey + @"\shell\open\command"))
+                {
+                    Assert.Contains(Application.ExecutablePath, (string)key.GetValue(""));
+                }
+                form.Close();
+            }
+        }
+    }
+}
