@@ -26,4 +26,13 @@ Public Module TestProgram
         Next
         Return False
     End Function
+
+    ''' <summary>Waits (at most a second) for what a broadcast write, which gets no answer, changes.</summary>
+    Public Function Eventually(ByVal Done As Func(Of Boolean)) As Boolean
+        For i As Integer = 1 To 100
+            If Done() Then Return True
+            Threading.Thread.Sleep(10)
+        Next
+        Return Done()
+    End Function
 End Module
