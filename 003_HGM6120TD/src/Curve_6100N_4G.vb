@@ -77,7 +77,7 @@ Public Class FrmSelectCurve
     Inherits Form
     Public ReadOnly TxtFile As New TextBox With {.Left = 10, .Top = 12, .Width = 300}
     Private ReadOnly BtnBrowse As New Button With {.Text = "...", .Left = 315, .Top = 10, .Width = 30}
-    Public ReadOnly BtnOK As New Button With {.Text = "OK", .Left = 170, .Top = 45}
+    Public ReadOnly BtnOK As New Button With {.Text = "OK", .Left = 170, .Top = 45, .DialogResult = DialogResult.OK}
     Private ReadOnly BtnCancel As New Button With {.Text = "Cancel", .Left = 260, .Top = 45, .DialogResult = DialogResult.Cancel}
 
     Public Sub New()
@@ -100,8 +100,8 @@ Public Class FrmSelectCurve
                 Dim xy() As String = lines(i).Split(","c)
                 selectCurve.PointXY(i) = New PointF(CSng(xy(0)), CSng(xy(1)))
             Next
-            DialogResult = DialogResult.OK
         Catch ex As Exception
+            DialogResult = DialogResult.None
             MsgBox(TxtFile.Text & " - " & ex.Message, MsgBoxStyle.Information, SmartGen.Common.Info(ParaSet_6100N_4G.info_Text.提示))
         End Try
     End Sub

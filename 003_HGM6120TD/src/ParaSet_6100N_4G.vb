@@ -33,4 +33,21 @@ Module ParaSet_6100N_4G
     Public PileStartStopCondition_C() As String = {"电池组电压到上限", "充电完成时间到", "电压到上限或充电完成时间到"}
     Public PileStartStopCondition_TW() As String = {"電池組電壓到上限", "充電完成時間到", "電壓到上限或充電完成時間到"}
     Public PileStartStopCondition_E() As String = {"Pile Volt UpperLimit", "Charge Finish Time", "UpperLimit Or Finish Time"}
+    Public Action_C() As String = {"警告", "停机"}
+    Public Action_TW() As String = {"警告", "停機"}
+    Public Action_E() As String = {"Warn", "Shutdown"}
+    Public PowerOnMode_C() As String = {"停机模式", "手动模式", "自动模式"}
+    Public PowerOnMode_TW() As String = {"停機模式", "手動模式", "自動模式"}
+    Public PowerOnMode_E() As String = {"Stop Mode", "Manual Mode", "Auto Mode"}
+    Public LanguageList_C() As String = {"简体中文", "English"}
+    Public LanguageList_E() As String = {"简体中文", "English"}
+    Public TempUnit() As String = {"°C", "°F"}
+    Public PressUnit() As String = {"kPa", "psi", "bar"}
+    Public ACSystem() As String = {"3P4W", "3P3W", "2P3W", "1P2W"}
+    Public InputActive_C() As String = {"闭合有效", "断开有效"}
+    Public InputActive_TW() As String = {"閉合有效", "斷開有效"}
+    Public InputActive_E() As String = {"Close to Activate", "Open to Activate"}
+    Public OverCurrent_C() As String = {"定时限", "反时限"}
+    Public OverCurrent_TW() As String = {"定時限", "反時限"}
+    Public OverCurrent_E() As String = {"Definite Time", "Inverse Time"}
 End Module

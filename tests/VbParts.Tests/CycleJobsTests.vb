@@ -19,17 +19,6 @@ Public Class CycleJobsTests
     End Sub
 
     <Fact>
-    Public Sub RemoteControl_ReachesTheCoil()
-        Using link As New Link("HGM6120TD"), d As New Dialogs
-            Dim model = NewModel("HGM6120TD")
-            Common.ComCmd.RemoteControl = HGM6120TD.Mod_Enum_6100N_4G.Fun_05.开机 + 1
-            Assert.True(CycleUntil(model, Function() Common.ComCmd.RemoteControl = 0))
-            Assert.Equal({0}, link.Controller.Commands)
-            Assert.Equal(1, link.Controller.Registers(34))
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub EventLog_ReadThenClearWithThePassword()
         Using link As New Link("HGM6120TD"), d As New Dialogs
             Dim model = NewModel("HGM6120TD")

@@ -4,7 +4,10 @@ Imports SmartGen
 Public Module TestProgram
     Public Function NewModel(ByVal Name As String) As Common
         Common.fr = New Form
+        If Common.Frm_MDI IsNot Nothing Then Common.Frm_MDI.Close()
         Common.Frm_MDI = New Form With {.IsMdiContainer = True}
+        ' as the main window does on mono: pages keep the MDI area's size
+        AddHandler Common.Frm_MDI.Controls.OfType(Of MdiClient).Single.ControlAdded, Sub(s, e) e.Control.AutoSize = False
         Common.TopLable = New Label
         Common.ProgressBar = New ToolStripProgressBar
         Common.BtnCancel = New ToolStripButton
@@ -33,6 +36,16 @@ Public Module TestProgram
             If Done() Then Return True
             Threading.Thread.Sleep(10)
         Next
+        Return Done()
+    End Function
+
+    ''' <summary>Lets the windows run (at most two seconds) until Done holds.</summary>
+    Public Function Pump(ByVal Done As Func(Of Boolean)) As Boolean
+        Dim until As Date = Now.AddSeconds(2)
+        Do Until Done() OrElse Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
         Return Done()
     End Function
 End Module
