@@ -73,8 +73,8 @@ namespace HGM9X00
             打印PToolStripMenuItem = new ToolStripMenuItem { Visible = false };
             退出XToolStripMenuItem = new ToolStripMenuItem();
             通讯CToolStripMenuItem = new ToolStripMenuItem();
-            读取配置RToolStripMenuItem = new ToolStripMenuItem { Enabled = false };
-            写入配置WToolStripMenuItem = new ToolStripMenuItem { Enabled = false };
+            读取配置RToolStripMenuItem = new ToolStripMenuItem();
+            写入配置WToolStripMenuItem = new ToolStripMenuItem();
             停止位ToolStripMenuItem = new ToolStripMenuItem();
             ToolStripMenuItem5 = new ToolStripMenuItem("1") { Checked = true };
             ToolStripMenuItem6 = new ToolStripMenuItem("2");
@@ -83,8 +83,8 @@ namespace HGM9X00
             帮助内容ToolStripMenuItem = new ToolStripMenuItem();
             ContentsToolStripMenuItem = new ToolStripMenuItem();
             ToolStrip1 = new ToolStrip();
-            TLSBtn_ReadConfig = new ToolStripButton { Enabled = false };
-            TLSBtn_WriteConfig = new ToolStripButton { Enabled = false };
+            TLSBtn_ReadConfig = new ToolStripButton();
+            TLSBtn_WriteConfig = new ToolStripButton();
             TLSBtnCancel = new ToolStripButton { Visible = false };
             ToolStripButton7 = new ToolStripButton();
             ToolStripLabel4 = new ToolStripLabel { Visible = false };

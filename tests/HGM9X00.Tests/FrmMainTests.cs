@@ -79,7 +79,7 @@ namespace HGM9X00.Tests
             {
                 link.Controller.Registers[1000] = 42;
                 FrmMain form = Start(link, "HGM6120TD");
-                Assert.True(Until(() => form.TLSBtn_ReadConfig.Enabled));
+                Assert.True(Until(() => form.ToolStripStatusLabel2.Text == "已连接 - HGM6120T"));
                 d.Answer = DialogResult.OK;
                 form.TLSBtn_ReadConfig.PerformClick();
                 Assert.IsType<HGM6120.HGM6120>(Define.CurrentContr);
@@ -97,7 +97,7 @@ namespace HGM9X00.Tests
             using (Dialogs d = new Dialogs { Answer = DialogResult.Cancel })
             {
                 FrmMain form = Start(link, "HGM6120TD");
-                Assert.True(Until(() => form.TLSBtn_WriteConfig.Enabled));
+                Assert.True(Until(() => form.ToolStripStatusLabel2.Text == "已连接 - HGM6120T"));
                 form.TLSBtn_WriteConfig.PerformClick();
                 Assert.Contains("请选择正确的控制器型号", d.Seen);
                 Assert.False(SmartGen.Common.ComCmd.WConfig);
@@ -107,13 +107,81 @@ namespace HGM9X00.Tests
             using (Dialogs d = new Dialogs { Answer = DialogResult.Cancel })
             {
                 FrmMain form = Start(link, "HGM6120TD");
-                Assert.True(Until(() => form.TLSBtn_WriteConfig.Enabled));
+                Assert.True(Until(() => form.ToolStripStatusLabel2.Text == "已连接 - HGM6120TD"));
                 form.TLSBtn_WriteConfig.PerformClick();
                 Assert.False(SmartGen.Common.ComCmd.WConfig);
                 d.Answer = DialogResult.OK;
                 form.TLSBtn_WriteConfig.PerformClick();
                 Assert.True(Until(() => d.Seen.Contains("模块配置写入完成")));
                 form.Close();
+            }
+        }
+
+        [Fact]
+        public void CloudRead_UsesTheAddressFieldAndOffersToUnlockALockedController()
+        {
+            using (Link link = new Link("HGM6120TD", true))
+            using (Dialogs d = new Dialogs())
+            {
+                FrmMain form = Start(link, "HGM6120TD");
+                My.MySettingsProperty.Settings.ComStyle = 4;
+                My.MySettingsProperty.Settings.CloudPort = Link.NextPort;
+                form.IpAddr1.Text = "127.0.0.1";
+                link.Cloud.LockedBy = "other-pc";
+                form.ToolStripButton7.PerformClick();
+                form.TLSBtn_ReadConfig.PerformClick();
+                Assert.Contains("被其它机器锁定中,是否解锁?", d.Seen);
+                Assert.Null(link.Cloud.LockedBy);
+                link.Controller.Registers[2000] = 3;
+                form.TLSBtn_ReadConfig.PerformClick();
+                Assert.True(Until(() => d.Seen.Contains("读取配置完成")));
+                Assert.Equal(3, HGM6120TD.Define_6100N_4G.BigConfig_2000.ConfigList[0].IndataValue);
+                Assert.Null(link.Cloud.LockedBy);
+                form.IpAddr1.Text = "127.0.0.2";
+                form.ToolStripButton7.PerformClick();
+                form.TLSBtn_ReadConfig.PerformClick();
+                Assert.Contains(d.Seen, s => s.StartsWith("读取数据失败-"));
+                My.MySettingsProperty.Settings.ComStyle = 0;
+                form.Close();
+            }
+        }
+
+        [Fact]
+        public void LinkCheck_ReopensThePortWithTheSettings()
+        {
+            using (Link link = new Link("HGM6120TD"))
+            using (Dialogs d = new Dialogs { Answer = DialogResult.Cancel })
+            {
+                FrmMain form = Start(link, "HGM6120TD");
+                My.MySettingsProperty.Settings.PortName = "/nonexistent";
+                Define.COM.Close();
+                form.ToolStripButton7.PerformClick();
+                Assert.True(Until(() => form.ToolStripStatusLabel2.Text == "未连接"));
+                My.MySettingsProperty.Settings.PortName = link.PortName;
+                form.ToolStripButton7.PerformClick();
+                Assert.True(Until(() => form.ToolStripStatusLabel2.Text == "已连接 - HGM6120TD"));
+                form.Close();
+            }
+        }
+
+        [Fact]
+        public void Help_OpensTheFileOfTheLanguage()
+        {
+            string seen = System.IO.Path.GetTempFileName();
+            string viewer = seen + ".sh";
+            System.IO.File.WriteAllText(viewer, "#!/bin/sh\necho \"$1\" > " + seen + "\n");
+            System.Diagnostics.Process.Start("chmod", "+x " + viewer).WaitForExit();
+            Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", viewer);
+            using (Link link = new Link("HGM6120TD"))
+            using (Dialogs d = new Dialogs { Answer = DialogResult.Cancel })
+            {
+                foreach (string language in new[] { "2", "1" })
+                {
+                    FrmMain form = Start(link, "HGM6120TD", language);
+                    form.OpenHelp();
+                    Assert.True(Until(() => System.IO.File.ReadAllText(seen).Contains(language == "1" ? "Help_US.chm" : "Help_CN.chm")));
+                    form.Close();
+                }
             }
         }
 

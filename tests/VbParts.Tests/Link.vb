@@ -11,7 +11,7 @@ Public Class Link
     Public ReadOnly PortName As String
     Private ReadOnly Socat As Process
     Private ReadOnly Port As FileStream
-    Private Shared NextPort As Integer = 18880
+    Public Shared NextPort As Integer = 18880
 
     Public Sub New(ByVal Model As String, Optional ByVal UseCloud As Boolean = False)
         Controller = New Stubs.Controller(Model)
