@@ -75,9 +75,9 @@ End Class
 ''' <summary>Loads a curve from a text file of eight lines "X,Y" into selectCurve.</summary>
 Public Class FrmSelectCurve
     Inherits Form
-    Public ReadOnly TxtFile As New TextBox With {.Left = 10, .Top = 12, .Width = 300}
+    Private ReadOnly TxtFile As New TextBox With {.Left = 10, .Top = 12, .Width = 300}
     Private ReadOnly BtnBrowse As New Button With {.Text = "...", .Left = 315, .Top = 10, .Width = 30}
-    Public ReadOnly BtnOK As New Button With {.Text = "OK", .Left = 170, .Top = 45, .DialogResult = DialogResult.OK}
+    Private ReadOnly BtnOK As New Button With {.Text = "OK", .Left = 170, .Top = 45, .DialogResult = DialogResult.OK}
     Private ReadOnly BtnCancel As New Button With {.Text = "Cancel", .Left = 260, .Top = 45, .DialogResult = DialogResult.Cancel}
 
     Public Sub New()

@@ -85,6 +85,30 @@ Public Class MonitorPagesTests
     End Sub
 
     <Fact>
+    Public Sub CustomTheme_PictureGoesWithTheNextWrite()
+        Using link As New Link("HGM6120TD"), d As New Dialogs
+            Dim model = NewModel("HGM6120TD")
+            Dim page = Open(Of Frm_UserPage_HGM6100N)(model, "UserPage")
+            Dim file As String = IO.Path.GetTempFileName & ".png"
+            Using b As New Bitmap(128, 64)
+                Using g = Graphics.FromImage(b)
+                    g.Clear(Color.White)
+                    g.FillRectangle(Brushes.Black, 0, 0, 16, 1)
+                End Using
+                b.Save(file)
+            End Using
+            page.SetPicture(file)
+            Assert.True(Common.ComCmd.WritePicture)
+            Common.ComCmd.WConfig = True
+            Assert.True(CycleUntil(model, Function() Not Common.ComCmd.WConfig))
+            Assert.Equal(&HFFFF, link.Controller.Registers(Common_6100N_4G.Addr_Picture))
+            Assert.Equal(0, link.Controller.Registers(Common_6100N_4G.Addr_Picture + 1))
+            Assert.False(Common.ComCmd.WritePicture)
+            Assert.Contains("模块配置写入完成", d.Seen)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CloudAndGsmPages_KeepTheirTextsAndReadOverTheCloud()
         Using link As New Link("HGM6120TD", True), d As New Dialogs
             link.Controller.Registers(23) = 1499
