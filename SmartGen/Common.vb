@@ -128,7 +128,7 @@ Public Class Common
         cb.Items.AddRange(If(Language = _Language.C, c, If(Language = _Language.TW, tw, e)))
     End Sub
 
-    Friend Shared Function Txt(ByVal c As String, ByVal tw As String, ByVal e As String) As String
+    Public Shared Function Txt(ByVal c As String, ByVal tw As String, ByVal e As String) As String
         Return If(Language = _Language.C, c, If(Language = _Language.TW, tw, e))
     End Function
 

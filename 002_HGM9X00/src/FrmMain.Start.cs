@@ -25,7 +25,7 @@ namespace HGM9X00
 
         private static string T(string c, string tw, string e)
         {
-            return SmartGen.Common.Language == SmartGen.Common._Language.C ? c : SmartGen.Common.Language == SmartGen.Common._Language.TW ? tw : e;
+            return SmartGen.Common.Txt(c, tw, e);
         }
 
         private void FrmMain_Load(object sender, EventArgs e)

@@ -90,7 +90,7 @@ Public Class Page_6100N_4G
     End Sub
 
     Public Shared Function Lang(ByVal Texts() As String) As String
-        Return If(Language = _Language.C, Texts(0), If(Language = _Language.TW, Texts(1), Texts(2)))
+        Return Txt(Texts(0), Texts(1), Texts(2))
     End Function
 
     Private Sub Page_Load(ByVal sender As Object, ByVal e As EventArgs)

@@ -23,9 +23,9 @@ Public Class MonitorPage_6100N_4G
         Grid.Columns.Add("N", "")
         Grid.Columns.Add("V", "")
         For i As Integer = 0 To Items.Length - 1
-            Grid.Rows.Add(Lang({[Enum].GetName(GetType(Monitor), Items(i)), TW(i), E(i)}), "")
+            Grid.Rows.Add(Page_6100N_4G.Lang({[Enum].GetName(GetType(Monitor), Items(i)), TW(i), E(i)}), "")
         Next
-        BtnRead.Text = Lang({"读数据", "讀數據", "Read"})
+        BtnRead.Text = Page_6100N_4G.Lang({"读数据", "讀數據", "Read"})
         BtnRead.Visible = (ComStyle = 4)
         AddHandler BtnRead.Click, AddressOf CloudRead
         AddHandler Load, Sub()
@@ -37,10 +37,6 @@ Public Class MonitorPage_6100N_4G
                                    Tmr.Stop()
                                End Sub
     End Sub
-
-    Protected Shared Function Lang(ByVal Texts() As String) As String
-        Return Page_6100N_4G.Lang(Texts)
-    End Function
 
     Public Sub CloudRead(ByVal sender As Object, ByVal e As EventArgs)
         Cloud_RWData_6100N_4G.Cloud_Load_Pic = Busy
@@ -181,7 +177,7 @@ Public Class AdjustPage_6100N_4G
         End If
     End Sub
     Protected Function Button(ByVal C As String, ByVal TW As String, ByVal E As String, ByVal Click As Action) As Button
-        Dim b As New Button With {.Width = 160, .Text = Lang({C, TW, E})}
+        Dim b As New Button With {.Width = 160, .Text = Page_6100N_4G.Lang({C, TW, E})}
         AddHandler b.Click, Sub() Click()
         Top.Controls.Add(b)
         Return b
@@ -255,7 +251,7 @@ Public Class Frm_Cloud
         Num(Config_2500.实时数据上传间隔, "實時數據上傳間隔", "Real-time Upload Interval", 0, 3600, "s")
         If ComStyle = 4 Then
             Dim busy As New PictureBox With {.Width = 24, .Height = 24, .Visible = False, .BackColor = Color.Gray}
-            Dim read As New Button With {.Width = 220, .Text = Lang({"读监控数据", "讀監控數據", "Read Monitor Data"})}
+            Dim read As New Button With {.Width = 220, .Text = Page_6100N_4G.Lang({"读监控数据", "讀監控數據", "Read Monitor Data"})}
             Panel.Controls.AddRange({read, busy})
             AddHandler read.Click, Sub()
                                        Cloud_RWData_6100N_4G.Cloud_Load_Pic = busy
@@ -282,7 +278,7 @@ Public Class Frm_GSM
             TextRow(p(1), 10, "电话号码" & n, "電話號碼" & n, "Phone " & n)
         Next
         Dim line As New FlowLayoutPanel With {.AutoSize = True}
-        line.Controls.AddRange({New Label With {.Width = 220, .Text = Lang({"站点信息", "站點信息", "Site Description"})}, Description})
+        line.Controls.AddRange({New Label With {.Width = 220, .Text = Page_6100N_4G.Lang({"站点信息", "站點信息", "Site Description"})}, Description})
         Panel.Controls.Add(line)
         For n As Integer = 1 To 20
             Num(CType(Config_GSM_2600.短信通知内容设置1 + n - 1, Config_GSM_2600), "短信通知內容設置" & n, "SMS Notice " & n, 0, 65535)
