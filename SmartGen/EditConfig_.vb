@@ -3,7 +3,7 @@ Namespace Global.UserControl
     ''' One numeric setting: its caption, a number box with CNumPoint decimals, the unit, a track bar
     ''' from CTrackMin to CTrackMax, the range text and, when CViewStyle = CView, the CView text.
     ''' CValue is the stored integer and the box shows CValue / CNTScale (100 with CNTScale 10 shows
-    ''' 10.0). CValueChange is raised when the value changes.
+    ''' 10.0). CValueChange is raised whenever CValue is set, the same value again included.
     ''' </summary>
     Public Class EditConfig_
         Inherits System.Windows.Forms.UserControl
@@ -157,10 +157,9 @@ Namespace Global.UserControl
                 Return _CValue
             End Get
             Set(ByVal value As Long)
-                Dim changed As Boolean = (value <> _CValue)
                 _CValue = value
                 Show_()
-                If changed Then RaiseEvent CValueChange(Me, EventArgs.Empty)
+                RaiseEvent CValueChange(Me, EventArgs.Empty)
             End Set
         End Property
 

@@ -166,9 +166,9 @@ Public Class AdjustPage_6100N_4G
     Friend Sub New(ByVal _Items As Monitor(), ByVal TW() As String, ByVal E() As String)
         MyBase.New(_Items, TW, E)
     End Sub
-    Public Sub WriteWords(ByVal Base As Integer, ByVal Values() As Long, Optional ByVal Addresses() As UInt16 = Nothing)
+    Public Sub WriteWords(ByVal Base As Integer, ByVal Values() As Long)
         JZDataBuf = Values
-        JZAddrBuf = If(Addresses, New UInt16(0) {})
+        JZAddrBuf = New UInt16(0) {}
         ComCmd.WriteJZData = Base
         If ComStyle = 4 Then
             Cloud_RWData_6100N_4G.Cloud_Load_Pic = Busy
@@ -184,7 +184,7 @@ Public Class AdjustPage_6100N_4G
     End Function
 End Class
 
-''' <summary>The controller's date and time (Monitor 72-78, written from 72 on) and accumulated data (42-49, written by address).</summary>
+''' <summary>The controller's date and time (Monitor 72-78, written from 72 on) and accumulated data (42-49, written from 42 on).</summary>
 Public Class Frm_TimeAdjust
     Inherits AdjustPage_6100N_4G
     Public ReadOnly Values As New TextBox With {.Width = 300}
@@ -204,7 +204,7 @@ Public Class Frm_TimeAdjust
     ''' <summary>The eight words of the box (Monitor 42-49), separated by commas.</summary>
     Public Sub WriteAccumulation()
         Dim v() As Long = Values.Text.Split(","c).Select(Function(s) CLng(Val(s))).ToArray
-        WriteWords(1, v, Enumerable.Range(Monitor.油机运行累计小时高位, v.Length).Select(Function(a) CUShort(a)).ToArray)
+        WriteWords(Monitor.油机运行累计小时高位, v)
     End Sub
 End Class
 

@@ -72,6 +72,7 @@ Public Class LibraryTests
         Assert.Equal(100, e.Controls.OfType(Of TrackBar).Single.Value)
         box.Value = 12.5D
         Assert.Equal(125, e.CValue)
-        Assert.Equal(2, changes)
+        e.CValue = 125
+        Assert.Equal(3, changes)
     End Sub
 End Class

@@ -51,20 +51,22 @@ Public Class MonitorPagesTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub TimeAdjust_WritesTheTimeAndTheAccumulation()
-        Using link As New Link("HGM6120TD"), d As New Dialogs
+    <Theory, InlineData(False), InlineData(True)>
+    Public Sub TimeAdjust_WritesTheTimeAndTheAccumulation(ByVal Cloud As Boolean)
+        Using link As New Link("HGM6120TD", Cloud), d As New Dialogs
+            link.Controller.Registers(1) = 230
             Dim model = NewModel("HGM6120TD")
+            Mod_HTTP.Cloud_ContrName = "HGM6120TD"
             Dim page = Open(Of Frm_TimeAdjust)(model, "TimeAdjust")
             page.WriteTime(#3/4/2027 5:06:07 AM#)
             Assert.True(CycleUntil(model, Function() Common.ComCmd.WriteJZData = 0))
             Assert.True(Eventually(Function() link.Controller.Registers(78) = 7))
             Assert.Equal({2027, 3, 4, 4, 5, 6}, Enumerable.Range(72, 6).Select(Function(r) CInt(link.Controller.Registers(r))))
-            page.Values.Text = "1,2,3"
+            page.Values.Text = "3"
             page.WriteAccumulation()
             Assert.True(CycleUntil(model, Function() Common.ComCmd.WriteJZData = 0))
-            Assert.True(Eventually(Function() link.Controller.Registers(44) = 3))
-            Assert.Equal(1, link.Controller.Registers(42))
+            Assert.True(Eventually(Function() link.Controller.Registers(42) = 3))
+            Assert.Equal(230, link.Controller.Registers(1))
         End Using
     End Sub
 
