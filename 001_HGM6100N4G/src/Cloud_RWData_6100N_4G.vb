@@ -99,10 +99,11 @@ Module Cloud_RWData_6100N_4G
                     Unlock_Cloud()
                     MsgBox(Info(ParaSet_6100N_4G.info_Text.写入数据失败) & "-" & Cloud_RetrunData.errorMsg, MsgBoxStyle.Information, Info(ParaSet_6100N_4G.info_Text.提示))
                     Exit Sub
-                ' A wrong password only clears the write flag and the progress bar.
+                ' A wrong password clears the write flag and the progress bar and unlocks.
                 Case ReadPWResult.密码错误
                     ComCmd.WConfig = False
                     ProgressBar.Visible = False
+                    Unlock_Cloud()
                     Exit Sub
                 Case Else
 
@@ -230,6 +231,7 @@ Module Cloud_RWData_6100N_4G
                         End If
                         Exit Sub
                     Case ReadPWResult.密码错误
+                        Unlock_Cloud()
                         Exit Sub
                 End Select
             End If

@@ -195,7 +195,7 @@ namespace HGM9X00
 
                         // Word 171 holds the version in tenths, so a value of 12 is shown as
                         // "V1.2".
-                        Define.CurrentMonitorModuleVer = ("V" + string.Format(Conversions.ToString((double)Define.RealTimeData[171] / 10.0), "0.0"));
+                        Define.CurrentMonitorModuleVer = ("V" + ((double)Define.RealTimeData[171] / 10.0).ToString("0.0"));
                         // HGM7200_Main runs the actual polling step. The error flags it leaves
                         // behind are checked right after it to decide the status shown on this
                         // tick.
@@ -656,7 +656,7 @@ namespace HGM9X00
                 // IfWriteConfig is cleared before the warning dialog opens, so the write goes
                 // ahead only if the dialog itself sets it to true.
                 Define.IfWriteConfig = false;
-                FrmWarning frmWarning = new FrmWarning();
+                using FrmWarning frmWarning = new FrmWarning();
                 frmWarning.ShowDialog();
                 if (!Define.IfWriteConfig)
                 {

@@ -102,8 +102,8 @@ Module Cloud_RWData_6100N_4G
         MsgBox(Info(ParaSet_6100N_4G.info_Text.读取配置完成) & s, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, Info(ParaSet_6100N_4G.info_Text.提示))
     End Sub
     Sub Cloud_WriteData()
-        ' A communication failure releases the lock and reports. A wrong password only stops the
-        ' write, with no lock release or message here.
+        ' A communication failure releases the lock and reports. A wrong password stops the write
+        ' and releases the lock, with no message here.
         If ifReadPassword = False Then
             Select Case Common_6100N_4G.ReadModulePassword()
                 Case Common_6100N_4G.ReadPWResult.通讯失败
@@ -114,6 +114,7 @@ Module Cloud_RWData_6100N_4G
                 Case Common_6100N_4G.ReadPWResult.密码错误
                     ComCmd.WConfig = False
                     ProgressBar.Visible = False
+                    Unlock_Cloud()
                     Return
             End Select
         End If
@@ -167,7 +168,7 @@ Module Cloud_RWData_6100N_4G
         If WriteConfig_Cloud(Define_6100N_4G.BigConfig_2000, 50, 5) = False Then
             Return
         End If
-        If WriteConfig_Cloud(Define_6100N_4G.BigConfig_2100, 5, 5) = False Then
+        If WriteConfig_Cloud(Define_6100N_4G.BigConfig_2100, 55, 5) = False Then
             Return
         End If
         If WriteConfig_Cloud(Define_6100N_4G.BigConfig_3000, 60, 10) = False Then
@@ -274,6 +275,7 @@ Module Cloud_RWData_6100N_4G
                         End If
                         Return
                     Case Common_6100N_4G.ReadPWResult.密码错误
+                        Unlock_Cloud()
                         Return
                 End Select
             End If

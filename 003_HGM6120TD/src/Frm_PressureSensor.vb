@@ -155,7 +155,7 @@ Public Class Frm_PressureSensor
         ' The curve dialog may change Curve_Index, so it is read back after the dialog returns.
         ComboBox1.SelectedIndex = CurveDefine.Curve_Index
 
-        frmcurve.Close()
+        frmcurve.Dispose()
     End Sub
 
     Private Sub ComboBox1_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
