@@ -30,7 +30,7 @@ namespace HGM9X00
                 }
                 else if (!Common.warnFrmShow)
                 {
-                    int value;
+                    int ticksBetweenReads;
                     if (Common.Com_Refresh)
                     {
                         Common.Com_Refresh = false;
@@ -61,17 +61,17 @@ namespace HGM9X00
                         // while monitor data is being read, otherwise every 80.
                         if (Common.ComCmd.ReadMonitorData)
                         {
-                            value = 10;
+                            ticksBetweenReads = 10;
                         }
                         else
                         {
-                            value = 80;
+                            ticksBetweenReads = 80;
                         }
-                        // sumCount counts up to value + 1 before it resets, so with value 10 the
+                        // sumCount counts up to ticksBetweenReads + 1 before it resets, so with 10 the
                         // module info is read on every 12th tick. The checked increment would
                         // throw on overflow, and the catch below would swallow it, but the reset
                         // here keeps the count small.
-                        if (this.sumCount > value)
+                        if (this.sumCount > ticksBetweenReads)
                         {
                             this.sumCount = 0;
                             if (HGM9X00.Common.ReadMoudleInfo())
@@ -127,7 +127,7 @@ namespace HGM9X00
                         }
                         if (!Common.ComData_Err)
                         {
-                            this.ToolStripStatusLabel2.Image = ((Image)My.Resources.Resources.通讯正常);
+                            this.ToolStripStatusLabel2.Image = My.Resources.Resources.通讯正常;
                             this.ToolStripStatusLabel2.Text = HGM9X00.Common.Info(ParaSet.info_Text.已连接) + " - " + Define.CurrentMonitorModuleName;
                             this.TLSBtn_WriteConfig.Enabled = true;
                             this.TLSBtn_ReadConfig.Enabled = true;
@@ -152,12 +152,12 @@ namespace HGM9X00
                             // blink.
                             if (Operators.ConditionalCompareObjectEqual(this.ToolStripStatusLabel2.Tag, 1, false))
                             {
-                                this.ToolStripStatusLabel2.Image = ((Image)My.Resources.Resources.通讯连接);
+                                this.ToolStripStatusLabel2.Image = My.Resources.Resources.通讯连接;
                                 this.ToolStripStatusLabel2.Tag = 0;
                             }
                             else
                             {
-                                this.ToolStripStatusLabel2.Image = ((Image)My.Resources.Resources.通讯故障);
+                                this.ToolStripStatusLabel2.Image = My.Resources.Resources.通讯故障;
                                 this.ToolStripStatusLabel2.Tag = 1;
                             }
                             this.TLSBtn_WriteConfig.Enabled = false;
@@ -190,12 +190,12 @@ namespace HGM9X00
                         }
                         else
                         {
-                            Define.CurrentMonitorModuleName = "HGM" + Conversions.ToString((double)Define.RealTimeData[170]);
+                            Define.CurrentMonitorModuleName = "HGM" + Conversions.ToString(Define.RealTimeData[170]);
                         }
 
                         // Word 171 holds the version in tenths, so a value of 12 is shown as
                         // "V1.2".
-                        Define.CurrentMonitorModuleVer = ("V" + ((double)Define.RealTimeData[171] / 10.0).ToString("0.0"));
+                        Define.CurrentMonitorModuleVer = ("V" + (Define.RealTimeData[171] / 10.0).ToString("0.0"));
                         // HGM7200_Main runs the actual polling step. The error flags it leaves
                         // behind are checked right after it to decide the status shown on this
                         // tick.
@@ -212,12 +212,12 @@ namespace HGM9X00
                             this.读取配置RToolStripMenuItem.Enabled = false;
                             if (Operators.ConditionalCompareObjectEqual(this.ToolStripStatusLabel2.Tag, 1, false))
                             {
-                                this.ToolStripStatusLabel2.Image = ((Image)My.Resources.Resources.通讯连接);
+                                this.ToolStripStatusLabel2.Image = My.Resources.Resources.通讯连接;
                                 this.ToolStripStatusLabel2.Tag = 0;
                             }
                             else
                             {
-                                this.ToolStripStatusLabel2.Image = ((Image)My.Resources.Resources.通讯故障);
+                                this.ToolStripStatusLabel2.Image = My.Resources.Resources.通讯故障;
                                 this.ToolStripStatusLabel2.Tag = 1;
                             }
                             this.ToolStripProgressBar1.Visible = false;
@@ -273,9 +273,9 @@ namespace HGM9X00
                                     Common.ComData_Err = true;
                                     return;
                                 }
-                                this.ToolStripStatusLabel2.Text = HGM9X00.Common.Info(ParaSet.info_Text.已连接) + " - HGM" + Conversions.ToString((double)Define.RealTimeData[170]);
+                                this.ToolStripStatusLabel2.Text = HGM9X00.Common.Info(ParaSet.info_Text.已连接) + " - HGM" + Conversions.ToString(Define.RealTimeData[170]);
                             }
-                            this.ToolStripStatusLabel2.Image = ((Image)My.Resources.Resources.通讯正常);
+                            this.ToolStripStatusLabel2.Image = My.Resources.Resources.通讯正常;
                             this.TLSBtn_ReadConfig.Enabled = true;
                             this.读取配置RToolStripMenuItem.Enabled = true;
                             // Writing the configuration stays disabled while either real-time view
@@ -290,49 +290,48 @@ namespace HGM9X00
                                 this.TLSBtn_WriteConfig.Enabled = true;
                                 this.写入配置WToolStripMenuItem.Enabled = true;
                             }
-                            ToolStripStatusLabel toolStripStatusLabel = this.ToolStripStatusLabel6;
                             // The alarm label shows only the highest alarm present, checked in
                             // this order: bit 1, then bit 3, then bit 4, then bit 2 of status word
                             // 0. Each level has its own colours.
                             if (HGM9X00.Common.BitDataN(0, 1))
                             {
-                                toolStripStatusLabel.Visible = true;
-                                toolStripStatusLabel.Text = HGM9X00.Common.Info(ParaSet.info_Text.停机报警);
-                                toolStripStatusLabel.ForeColor = Color.White;
-                                toolStripStatusLabel.BackColor = Color.Red;
+                                this.ToolStripStatusLabel6.Visible = true;
+                                this.ToolStripStatusLabel6.Text = HGM9X00.Common.Info(ParaSet.info_Text.停机报警);
+                                this.ToolStripStatusLabel6.ForeColor = Color.White;
+                                this.ToolStripStatusLabel6.BackColor = Color.Red;
                             }
                             else if (HGM9X00.Common.BitDataN(0, 3))
                             {
-                                toolStripStatusLabel.Visible = true;
-                                toolStripStatusLabel.Text = HGM9X00.Common.Info(ParaSet.info_Text.跳闸停机);
-                                toolStripStatusLabel.ForeColor = Color.White;
-                                toolStripStatusLabel.BackColor = Color.Purple;
+                                this.ToolStripStatusLabel6.Visible = true;
+                                this.ToolStripStatusLabel6.Text = HGM9X00.Common.Info(ParaSet.info_Text.跳闸停机);
+                                this.ToolStripStatusLabel6.ForeColor = Color.White;
+                                this.ToolStripStatusLabel6.BackColor = Color.Purple;
                             }
                             else if (HGM9X00.Common.BitDataN(0, 4))
                             {
-                                toolStripStatusLabel.Visible = true;
+                                this.ToolStripStatusLabel6.Visible = true;
                                 if(Operators.CompareString(Define.InitValue[0], "HGM9580", false) == 0)
                                 {
-                                    toolStripStatusLabel.Text = HGM9X00.Common.Info(ParaSet.info_Text.跳闸报警2);
+                                    this.ToolStripStatusLabel6.Text = HGM9X00.Common.Info(ParaSet.info_Text.跳闸报警2);
                                 }
                                 else
                                 {
-                                    toolStripStatusLabel.Text = HGM9X00.Common.Info(ParaSet.info_Text.跳闸不停机报警);
+                                    this.ToolStripStatusLabel6.Text = HGM9X00.Common.Info(ParaSet.info_Text.跳闸不停机报警);
                                 }
-                                toolStripStatusLabel.ForeColor = Color.White;
-                                toolStripStatusLabel.BackColor = Color.Olive;
+                                this.ToolStripStatusLabel6.ForeColor = Color.White;
+                                this.ToolStripStatusLabel6.BackColor = Color.Olive;
                             }
                             else if (HGM9X00.Common.BitDataN(0, 2))
                             {
-                                toolStripStatusLabel.Visible = true;
-                                toolStripStatusLabel.Text = HGM9X00.Common.Info(ParaSet.info_Text.警告报警);
-                                toolStripStatusLabel.ForeColor = Color.Black;
-                                toolStripStatusLabel.BackColor = Color.Yellow;
+                                this.ToolStripStatusLabel6.Visible = true;
+                                this.ToolStripStatusLabel6.Text = HGM9X00.Common.Info(ParaSet.info_Text.警告报警);
+                                this.ToolStripStatusLabel6.ForeColor = Color.Black;
+                                this.ToolStripStatusLabel6.BackColor = Color.Yellow;
                             }
                             else
                             {
-                                toolStripStatusLabel.Text = "";
-                                toolStripStatusLabel.Visible = false;
+                                this.ToolStripStatusLabel6.Text = "";
+                                this.ToolStripStatusLabel6.Visible = false;
                             }
                             // On a local link the prompt comes up only after a nonzero model code
                             // has arrived and no Ucode read is in progress. Accepting it queues
@@ -356,11 +355,8 @@ namespace HGM9X00
                     }
                 }
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
-                ProjectData.ClearProjectError();
             }
             finally
             {
@@ -407,7 +403,7 @@ namespace HGM9X00
 
         private void TLSBtn_ReadConfig_Click(object sender, EventArgs e)
         {
-            string text = "";
+            string configuredModel = "";
             // A read that is already in progress makes this click do nothing, so the same read is
             // never queued twice.
             if (Common.ComCmd.RConfig)
@@ -416,10 +412,9 @@ namespace HGM9X00
             }
             if(Common.ComStyle == 4)
             {
-                DateTime now = DateAndTime.Now;
                 // StartTicks is stamped before the cloud request is sent, so the cloud code can
                 // measure elapsed time from this click.
-                Mod_HTTP.StartTicks = now.Ticks;
+                Mod_HTTP.StartTicks = DateAndTime.Now.Ticks;
                 if (Common.ComCmd.WConfig)
                 {
                     return;
@@ -490,21 +485,20 @@ namespace HGM9X00
                 // previous name is put back and the read is refused.
                 if (Operators.CompareString(Define.InitValue[0], Define.CurrentMonitorModuleName, false) != 0)//当前的控制器类型和当前的控制器监视器不同
                 {
-                    text = Define.InitValue[0];
+                    configuredModel = Define.InitValue[0];
                     Define.InitValue[0] = Define.CurrentMonitorModuleName;
-                    string key = Define.CurrentMonitorModuleName;
                     // The T models get an HGM6120 object and the TD models an HGM6120TD object.
                     // The tree is rebuilt from that object and the window title is updated to
                     // match.
-                    if (Operators.CompareString(key, "HGM6110T", false) != 0)
+                    if (Operators.CompareString(Define.CurrentMonitorModuleName, "HGM6110T", false) != 0)
                     {
-                        if (Operators.CompareString(key, "HGM6120T", false) != 0)
+                        if (Operators.CompareString(Define.CurrentMonitorModuleName, "HGM6120T", false) != 0)
                         {
-                            if (Operators.CompareString(key, "HGM6110TD", false) != 0)
+                            if (Operators.CompareString(Define.CurrentMonitorModuleName, "HGM6110TD", false) != 0)
                             {
-                                if (Operators.CompareString(key, "HGM6120TD", false) != 0)
+                                if (Operators.CompareString(Define.CurrentMonitorModuleName, "HGM6120TD", false) != 0)
                                 {
-                                    Define.InitValue[0] = text;
+                                    Define.InitValue[0] = configuredModel;
                                     Interaction.MsgBox(HGM9X00.Common.Info(ParaSet.info_Text.请选择正确的控制器型号), MsgBoxStyle.Information, HGM9X00.Common.Info(ParaSet.info_Text.提示));
                                     return;
                                 }
@@ -566,8 +560,7 @@ namespace HGM9X00
             Define.CancelFlag = 1;
             if (Common.ComStyle == 4)
             {
-                DateTime now = DateAndTime.Now;
-                Mod_HTTP.StartTicks = now.Ticks;
+                Mod_HTTP.StartTicks = DateAndTime.Now.Ticks;
                 // Over the cloud link, a read in progress also blocks a write, and only the
                 // HGM61x0T/TD models may be written this way.
                 if (Common.ComCmd.RConfig)
@@ -617,7 +610,7 @@ namespace HGM9X00
                 // starts with "HGM95".
                 if (Define.RealTimeData[170] > 9500)
                 {
-                    if (Operators.CompareString(Strings.Mid(Define.InitValue[0], 1, 5), Strings.Mid("HGM" + Conversions.ToString((double)Define.RealTimeData[170]), 1, 5), false) != 0)
+                    if (Operators.CompareString(Strings.Mid(Define.InitValue[0], 1, 5), Strings.Mid("HGM" + Conversions.ToString(Define.RealTimeData[170]), 1, 5), false) != 0)
                     {
                         Interaction.MsgBox(HGM9X00.Common.Info(ParaSet.info_Text.请选择正确的控制器型号), MsgBoxStyle.Information, HGM9X00.Common.Info(ParaSet.info_Text.提示));
                         ToolStripProgressBar1.Visible = false;

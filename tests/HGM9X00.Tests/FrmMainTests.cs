@@ -9,7 +9,7 @@ using Xunit;
 
 namespace HGM9X00.Tests
 {
-    /// <summary>The main window from its start against the controller stand-in (J1, J2, J3/J4 refusals, J7, J18, J20, J22).</summary>
+    /// <summary>The main window from its start against the controller stand-in: start, link, refused reads and writes, menus, address field.</summary>
     public class FrmMainTests
     {
         private static FrmMain Start(Link link, string model, string language = "0")

@@ -32,15 +32,15 @@ namespace HGM9X00
 			[DebuggerNonUserCode]
 			set
 			{
-				ElapsedEventHandler value2 = TimerLoop_Tick;
+				ElapsedEventHandler handler = TimerLoop_Tick;
 				if (_TimerLoop != null)
 				{
-					_TimerLoop.Elapsed -= value2;
+					_TimerLoop.Elapsed -= handler;
 				}
 				_TimerLoop = value;
 				if (_TimerLoop != null)
 				{
-					_TimerLoop.Elapsed += value2;
+					_TimerLoop.Elapsed += handler;
 				}
 			}
 		}
@@ -117,11 +117,10 @@ namespace HGM9X00
 				SmartGen.Common.fr.Close();
 				Define.InitValue[0] = "HGM6120T";
 				Define.CurrentContr = new HGM6120.HGM6120(Define.InitValue[0], true);
-				SmartGen.Common controller = Define.CurrentContr;
 				TreeView treeView = TreeView1;
 				// LoadTree takes the tree by reference and may hand back a different instance, so
 				// TreeView1 is reassigned from it.
-				controller.LoadTree(ref treeView);
+				Define.CurrentContr.LoadTree(ref treeView);
 				TreeView1 = treeView;
 				// The title is built after the new controller exists so ContrConfigName reflects
 				// the selected model.
@@ -144,9 +143,8 @@ namespace HGM9X00
 				SmartGen.Common.fr.Close();
 				Define.InitValue[0] = "HGM6120TD";
 				Define.CurrentContr = new HGM6120TD.HGM6120TD(Define.InitValue[0], true);
-				SmartGen.Common controller = Define.CurrentContr;
 				TreeView treeView = TreeView1;
-				controller.LoadTree(ref treeView);
+				Define.CurrentContr.LoadTree(ref treeView);
 				TreeView1 = treeView;
 				Text = SmartGen.Common.ContrConfigName + "  V" + Application.ProductVersion;
 				ComCheck();
