@@ -1,7 +1,7 @@
 Imports SmartGen.Common
 Imports HGM6120TD.Mod_Enum_6100N_4G
 Imports HGM6120TD.ParaSet_6100N_4G
-' The settings pages of the tree, each the registers of PAGES.md on a Page_6100N_4G.
+' The settings pages of the tree, each its registers on a Page_6100N_4G.
 
 Public Class Frm_Module
     Inherits Page_6100N_4G

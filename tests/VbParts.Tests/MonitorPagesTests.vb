@@ -1,7 +1,7 @@
 Imports SmartGen
 Imports HGM6120TD
 Imports HGM6120TD.Define_6100N_4G
-''' <summary>The monitoring, control, event, adjust, cloud and SGE01-4G pages, each starting its job of the cycle.</summary>
+''' <summary>The monitoring, control, event, adjust, cloud and SGE01-4G pages, each starting its step of the cycle.</summary>
 <Collection("link")>
 Public Class MonitorPagesTests
     Private Shared Function Open(Of T As Form)(ByVal Model As Common, ByVal Key As String) As T

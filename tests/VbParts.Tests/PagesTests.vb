@@ -2,7 +2,7 @@ Imports System.IO
 Imports SmartGen
 Imports HGM6120TD
 Imports HGM6120TD.Define_6100N_4G
-''' <summary>The pages of the tree (J8-J11): each node's page, the languages, the pressure and start condition 2 pages.</summary>
+''' <summary>The pages of the tree: each node's page, the languages, the pressure and start condition 2 pages.</summary>
 <Collection("link")>
 Public Class PagesTests
     Private Shared Function Nodes(ByVal c As TreeNodeCollection) As IEnumerable(Of TreeNode)

@@ -1,9 +1,9 @@
 Imports System.IO
 Imports SmartGen
 Imports HGM6120TD.Define_6100N_4G
-''' <summary>J12: .hgm save, open and conversion of an old text configuration.</summary>
+''' <summary>.hgm save, open and conversion of an old text configuration.</summary>
 <Collection("link")>
-Public Class FileJobsTests
+Public Class FileTests
     Private ReadOnly Dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "hgm-" & Guid.NewGuid.ToString("N"))).FullName
 
     <Fact>

@@ -1,7 +1,7 @@
 Imports SmartGen
-''' <summary>J5 and J6: cloud read, write, monitor read and calibration write, for TD (003) and T (001).</summary>
+''' <summary>Cloud read, write, monitor read and calibration write, for TD (003) and T (001).</summary>
 <Collection("link")>
-Public Class CloudJobsTests
+Public Class CloudTests
     <Fact>
     Public Sub TD_CloudReadAndWrite_LockThenUnlock()
         Using link As New Link("HGM6120TD", True), d As New Dialogs

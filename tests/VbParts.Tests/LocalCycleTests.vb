@@ -1,8 +1,8 @@
 Imports SmartGen
 Imports HGM6120TD.Define_6100N_4G
-''' <summary>J13-J17 through HGM6120TD's local cycle (WorkMain_6100N_4G) against the controller stand-in.</summary>
+''' <summary>Monitoring, remote control, event log, calibration and site description through HGM6120TD's local cycle (WorkMain_6100N_4G) against the controller stand-in.</summary>
 <Collection("link")>
-Public Class CycleJobsTests
+Public Class LocalCycleTests
     <Fact>
     Public Sub Monitoring_ReadsWordsAlarmAndChannelValues()
         Using link As New Link("HGM6120TD"), d As New Dialogs

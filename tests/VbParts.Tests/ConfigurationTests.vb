@@ -1,8 +1,8 @@
 Imports SmartGen
 Imports HGM6120TD.Define_6100N_4G
-''' <summary>J3 and J4 for HGM6120TD through its main cycle against the controller stand-in.</summary>
+''' <summary>Configuration read and write for HGM6120TD through its main cycle against the controller stand-in.</summary>
 <Collection("link")>
-Public Class ConfigJobsTests
+Public Class ConfigurationTests
     <Fact>
     Public Sub ReadConfiguration_LoadsEveryBlockAndSaysDone()
         Using link As New Link("HGM6120TD"), d As New Dialogs
