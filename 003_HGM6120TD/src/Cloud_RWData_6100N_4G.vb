@@ -211,9 +211,9 @@ Module Cloud_RWData_6100N_4G
     End Sub
     Sub Cloud_ReadMonitorData(Optional ByVal ifMsgOK As Boolean = True)
         Try
-            ' Function 3 reads &H81 = 129 registers from address 0. The copy below runs 0 To &H80,
+            ' Function 3 reads 129 registers from address 0. The copy below runs 0 To 128,
             ' which is the same 129 entries.
-            If Common_6100N_4G.ReadWriteData(ModAddr, &H3, &H0, &H81, 0) = False Then
+            If Common_6100N_4G.ReadWriteData(ModAddr, 3, 0, 129, 0) = False Then
                 ' hostiderror004 means another machine holds the lock. The lock is released only
                 ' if the user clicks OK, and the read is not retried.
                 If Cloud_RetrunData.errorMsg = GetErrorStr("hostiderror004") Then
@@ -228,7 +228,7 @@ Module Cloud_RWData_6100N_4G
 
                 Return
             End If
-            For i As Integer = 0 To &H80
+            For i As Integer = 0 To 128
                 Define_6100N_4G.RealTimeData(i) = Define_6100N_4G.InData(i)
             Next
 
@@ -299,7 +299,7 @@ Module Cloud_RWData_6100N_4G
                     End If
                     ' The base address is reset on failure here and again in Finally, so it is 0
                     ' after every exit.
-                    ComCmd.WriteJZData = &H0
+                    ComCmd.WriteJZData = 0
                     Return
                 End If
             Next
@@ -311,7 +311,7 @@ Module Cloud_RWData_6100N_4G
         Catch ex As Exception
             MsgBox("Error:Write_JZData", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, Info(ParaSet_6100N_4G.info_Text.提示))
         Finally
-            ComCmd.WriteJZData = &H0
+            ComCmd.WriteJZData = 0
             Cloud_Load_Pic.Visible = False
         End Try
     End Sub

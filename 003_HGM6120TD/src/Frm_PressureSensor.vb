@@ -5,7 +5,7 @@ Public Class Frm_PressureSensor
     ''' When the form is re-enabled, ReadValueFlag decides the direction. Either the stored config
     ''' reloads the controls, or the controls are written back to the config.
     ''' </summary>
-    Private Sub Frm_Mains_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.EnabledChanged
+    Private Sub Frm_PressureSensor_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.EnabledChanged
         If Me.Enabled = True Then
             If ReadValueFlag = True Then
                 ReadValue()
@@ -14,11 +14,11 @@ Public Class Frm_PressureSensor
             End If
         End If
     End Sub
-    Private Sub Frm_Mains_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub Frm_PressureSensor_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         WriteValue()
     End Sub
 
-    Private Sub Frm_Mains_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_PressureSensor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The items must exist before ReadValue sets SelectedIndex.
         AddComboItem(ComboBox1, ParaSet_6100N_4G.Pressure_C, ParaSet_6100N_4G.Pressure_TW, ParaSet_6100N_4G.Pressure_E)
         AddComboItem(ComboBox2, ParaSet_6100N_4G.Sensor_Action_C, ParaSet_6100N_4G.Sensor_Action_TW, ParaSet_6100N_4G.Sensor_Action_E)
@@ -31,14 +31,14 @@ Public Class Frm_PressureSensor
         Try
             ' A stored index outside the item list throws here. Every field after the failing line
             ' keeps its old value, and only the message is shown.
-            ComboBox2.SelectedIndex = BigConfig_1000.ConfigList(44).IndataValue
-            ComboBox3.SelectedIndex = BigConfig_2000.ConfigList(95).IndataValue
+            ComboBox2.SelectedIndex = BigConfig_1000.ConfigList(Config_1000.油压传感器开路动作).IndataValue
+            ComboBox3.SelectedIndex = BigConfig_2000.ConfigList(Config_2000.油压传感器模式选择).IndataValue
 
-            ComboBox1.SelectedIndex = BigConfig_1000.ConfigList(82).IndataValue
-            EditConfig_1.CValue = BigConfig_1000.ConfigList(30).IndataValue
+            ComboBox1.SelectedIndex = BigConfig_1000.ConfigList(Config_1000.油压类型).IndataValue
+            EditConfig_1.CValue = BigConfig_1000.ConfigList(Config_1000.油压过低停机值).IndataValue
             ' Only a stored 1 means checked.
-            CheckBox1.Checked = IIf(BigConfig_1000.ConfigList(69).IndataValue = 1, True, False)
-            EditConfig_5.CValue = BigConfig_2000.ConfigList(89).IndataValue
+            CheckBox1.Checked = IIf(BigConfig_1000.ConfigList(Config_1000.油压低禁止停机使能).IndataValue = 1, True, False)
+            EditConfig_5.CValue = BigConfig_2000.ConfigList(Config_2000.机房温度高警告值).IndataValue
 
         Catch exp As Exception
             MsgBox(Me.Text & " - ReadValue() Error!", MsgBoxStyle.Information, "提示")
@@ -47,13 +47,13 @@ Public Class Frm_PressureSensor
     End Sub
     Private Sub WriteValue()
         Try
-            BigConfig_1000.ConfigList(44).IndataValue = ComboBox2.SelectedIndex
-            BigConfig_2000.ConfigList(95).IndataValue = ComboBox3.SelectedIndex
+            BigConfig_1000.ConfigList(Config_1000.油压传感器开路动作).IndataValue = ComboBox2.SelectedIndex
+            BigConfig_2000.ConfigList(Config_2000.油压传感器模式选择).IndataValue = ComboBox3.SelectedIndex
 
-            BigConfig_1000.ConfigList(82).IndataValue = ComboBox1.SelectedIndex
-            BigConfig_1000.ConfigList(30).IndataValue = EditConfig_1.CValue
-            BigConfig_1000.ConfigList(69).IndataValue = IIf(CheckBox1.Checked = True, 1, 0)
-            BigConfig_2000.ConfigList(89).IndataValue = EditConfig_5.CValue
+            BigConfig_1000.ConfigList(Config_1000.油压类型).IndataValue = ComboBox1.SelectedIndex
+            BigConfig_1000.ConfigList(Config_1000.油压过低停机值).IndataValue = EditConfig_1.CValue
+            BigConfig_1000.ConfigList(Config_1000.油压低禁止停机使能).IndataValue = IIf(CheckBox1.Checked = True, 1, 0)
+            BigConfig_2000.ConfigList(Config_2000.机房温度高警告值).IndataValue = EditConfig_5.CValue
 
             ' Curve indices 2 to 8 copy eight points from the Edit_OilIn_Curve table row for that
             ' index into ConfigList 16-23 (X) and 24-31 (Y). Other indices leave those slots
@@ -63,8 +63,8 @@ Public Class Frm_PressureSensor
                     For I As Integer = 0 To 7
                         ' Each point is a fixed 5-character field, so point I=2 reads characters
                         ' 11-15. X is stored times 10 and Y as read.
-                        BigConfig_1106.ConfigList(16 + I).IndataValue = Val(Mid(Edit_OilIn_Curve(0, ComboBox1.SelectedIndex), I * 5 + 1, 5)) * 10
-                        BigConfig_1106.ConfigList(24 + I).IndataValue = Val(Mid(Edit_OilIn_Curve(1, ComboBox1.SelectedIndex), I * 5 + 1, 5))
+                        BigConfig_1106.ConfigList(Config_1106.油压第1个点X + I).IndataValue = Val(Mid(Edit_OilIn_Curve(0, ComboBox1.SelectedIndex), I * 5 + 1, 5)) * 10
+                        BigConfig_1106.ConfigList(Config_1106.油压第1个点Y + I).IndataValue = Val(Mid(Edit_OilIn_Curve(1, ComboBox1.SelectedIndex), I * 5 + 1, 5))
                     Next
                 Case Else
             End Select
@@ -158,7 +158,7 @@ Public Class Frm_PressureSensor
         frmcurve.Dispose()
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
+    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         ' Indices 0, 11 and 12 have no curve to edit or load.
         If ComboBox1.SelectedIndex = 0 Or ComboBox1.SelectedIndex = 11 Or ComboBox1.SelectedIndex = 12 Then
             Button1.Enabled = False
@@ -179,8 +179,8 @@ Public Class Frm_PressureSensor
             For I As Byte = 0 To 7
                 ' This uses the same layout as WriteValue: X times 10 goes into slots 16-23, and Y
                 ' goes into 24-31.
-                BigConfig_1106.ConfigList(16 + I).IndataValue = selectCurve.PointXY(I).X * 10
-                BigConfig_1106.ConfigList(24 + I).IndataValue = selectCurve.PointXY(I).Y
+                BigConfig_1106.ConfigList(Config_1106.油压第1个点X + I).IndataValue = selectCurve.PointXY(I).X * 10
+                BigConfig_1106.ConfigList(Config_1106.油压第1个点Y + I).IndataValue = selectCurve.PointXY(I).Y
             Next
         End If
     End Sub

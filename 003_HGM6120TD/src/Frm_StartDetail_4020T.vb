@@ -103,37 +103,37 @@ Public Class Frm_StartDetail_4020T
         ' The first failing assignment ends the block, so the controls after it keep their
         ' previous values.
         Try
-            EditConfig_1.CValue = BigConfig_2000.ConfigList(65).IndataValue
-            EditConfig_2.CValue = BigConfig_2000.ConfigList(66).IndataValue
-            ComboBox4.SelectedIndex = BigConfig_2000.ConfigList(74).IndataValue
-            EditConfig_8.CValue = BigConfig_2000.ConfigList(67).IndataValue
-            EditConfig_6.CValue = BigConfig_2000.ConfigList(68).IndataValue
-            EditConfig_7.CValue = BigConfig_2000.ConfigList(69).IndataValue
-            EditConfig_12.CValue = BigConfig_2000.ConfigList(71).IndataValue
-            EditConfig_11.CValue = BigConfig_2000.ConfigList(70).IndataValue
-            EditConfig_9.CValue = BigConfig_2000.ConfigList(75).IndataValue
-            EditConfig_5.CValue = BigConfig_2000.ConfigList(72).IndataValue
-            EditConfig_4.CValue = BigConfig_2000.ConfigList(73).IndataValue
+            EditConfig_1.CValue = BigConfig_2000.ConfigList(Config_2000.发电机循环运行时间).IndataValue
+            EditConfig_2.CValue = BigConfig_2000.ConfigList(Config_2000.发电机循环停机时间).IndataValue
+            ComboBox4.SelectedIndex = BigConfig_2000.ConfigList(Config_2000.电池组电压低停机条件).IndataValue
+            EditConfig_8.CValue = BigConfig_2000.ConfigList(Config_2000.电池组电压上限).IndataValue
+            EditConfig_6.CValue = BigConfig_2000.ConfigList(Config_2000.电池组电压下限).IndataValue
+            EditConfig_7.CValue = BigConfig_2000.ConfigList(Config_2000.电池组充电完成时间).IndataValue
+            EditConfig_12.CValue = BigConfig_2000.ConfigList(Config_2000.电池组最低充电时间).IndataValue
+            EditConfig_11.CValue = BigConfig_2000.ConfigList(Config_2000.负载电流下限).IndataValue
+            EditConfig_9.CValue = BigConfig_2000.ConfigList(Config_2000.负载电流检测延时).IndataValue
+            EditConfig_5.CValue = BigConfig_2000.ConfigList(Config_2000.机房温度上限).IndataValue
+            EditConfig_4.CValue = BigConfig_2000.ConfigList(Config_2000.机房温度下限).IndataValue
         Catch ex As Exception
             MsgBox(Me.Text & " - " & "ReadValue() Error!", MsgBoxStyle.Information, "提示")
             Exit Sub
         End Try
     End Sub
     Private Sub WriteValue()
-        BigConfig_2000.ConfigList(65).IndataValue = EditConfig_1.CValue
-        BigConfig_2000.ConfigList(66).IndataValue = EditConfig_2.CValue
+        BigConfig_2000.ConfigList(Config_2000.发电机循环运行时间).IndataValue = EditConfig_1.CValue
+        BigConfig_2000.ConfigList(Config_2000.发电机循环停机时间).IndataValue = EditConfig_2.CValue
         ' If nothing is selected, SelectedIndex is -1 and that is what gets stored.
-        BigConfig_2000.ConfigList(74).IndataValue = ComboBox4.SelectedIndex
+        BigConfig_2000.ConfigList(Config_2000.电池组电压低停机条件).IndataValue = ComboBox4.SelectedIndex
         ' With CNTScale 10 and a track of 0-999, these voltages are held in tenths: 100 means 10.0
         ' V.
-        BigConfig_2000.ConfigList(67).IndataValue = EditConfig_8.CValue
-        BigConfig_2000.ConfigList(68).IndataValue = EditConfig_6.CValue
-        BigConfig_2000.ConfigList(69).IndataValue = EditConfig_7.CValue
-        BigConfig_2000.ConfigList(71).IndataValue = EditConfig_12.CValue
-        BigConfig_2000.ConfigList(70).IndataValue = EditConfig_11.CValue
-        BigConfig_2000.ConfigList(75).IndataValue = EditConfig_9.CValue
-        BigConfig_2000.ConfigList(72).IndataValue = EditConfig_5.CValue
-        BigConfig_2000.ConfigList(73).IndataValue = EditConfig_4.CValue
+        BigConfig_2000.ConfigList(Config_2000.电池组电压上限).IndataValue = EditConfig_8.CValue
+        BigConfig_2000.ConfigList(Config_2000.电池组电压下限).IndataValue = EditConfig_6.CValue
+        BigConfig_2000.ConfigList(Config_2000.电池组充电完成时间).IndataValue = EditConfig_7.CValue
+        BigConfig_2000.ConfigList(Config_2000.电池组最低充电时间).IndataValue = EditConfig_12.CValue
+        BigConfig_2000.ConfigList(Config_2000.负载电流下限).IndataValue = EditConfig_11.CValue
+        BigConfig_2000.ConfigList(Config_2000.负载电流检测延时).IndataValue = EditConfig_9.CValue
+        BigConfig_2000.ConfigList(Config_2000.机房温度上限).IndataValue = EditConfig_5.CValue
+        BigConfig_2000.ConfigList(Config_2000.机房温度下限).IndataValue = EditConfig_4.CValue
     End Sub
 
 End Class

@@ -17,7 +17,7 @@ Module GSM
             ' string.
             ReadValueDes = UnicodeToChar(BigConfig_GSM_2600.ConfigList, BigConfig_GSM_2600.ConfigList(56).IndataValue, 57)
         Catch ex As Exception
-            ReadValueDes = Trim("")
+            ReadValueDes = ""
         End Try
     End Function
 

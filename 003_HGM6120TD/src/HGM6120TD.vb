@@ -19,7 +19,7 @@ Public Class HGM6120TD
         ContrMonitorName = _Name
         Call Initvalue_6100N_4G.SetInitvalue()
 
-        If ComStyle = 4 Then
+        If ComStyle = pParaEnum.ETHERNET_CLIENT_MODBUS_RTU Then
             ReadConfig_OK_Flag = False
         End If
 
@@ -276,7 +276,7 @@ Public Class HGM6120TD
                 i += 1
                 ' Element names are 1-based and padded to four digits: N0001, N0002, and so on.
                 writer.WriteStartElement("N" & Format(i, "0000"))
-                writer.WriteAttributeString("Value", CType(ConfigItem.IndataValue, UInteger))
+                writer.WriteAttributeString("Value", ConfigItem.IndataValue)
                 writer.WriteEndElement()
             Next
             writer.WriteEndElement()
@@ -285,7 +285,7 @@ Public Class HGM6120TD
             For Each ConfigItem As Config In BigConfig_1106.ConfigList
                 i += 1
                 writer.WriteStartElement("N" & Format(i, "0000"))
-                writer.WriteAttributeString("Value", CType(ConfigItem.IndataValue, UInteger))
+                writer.WriteAttributeString("Value", ConfigItem.IndataValue)
                 writer.WriteEndElement()
             Next
             writer.WriteEndElement()
@@ -294,7 +294,7 @@ Public Class HGM6120TD
             For Each ConfigItem As Config In BigConfig_2000.ConfigList
                 i += 1
                 writer.WriteStartElement("N" & Format(i, "0000"))
-                writer.WriteAttributeString("Value", CType(ConfigItem.IndataValue, UInteger))
+                writer.WriteAttributeString("Value", ConfigItem.IndataValue)
                 writer.WriteEndElement()
             Next
             writer.WriteEndElement()
@@ -303,7 +303,7 @@ Public Class HGM6120TD
             For Each ConfigItem As Config In BigConfig_2100.ConfigList
                 i += 1
                 writer.WriteStartElement("N" & Format(i, "0000"))
-                writer.WriteAttributeString("Value", CType(ConfigItem.IndataValue, UInteger))
+                writer.WriteAttributeString("Value", ConfigItem.IndataValue)
                 writer.WriteEndElement()
             Next
             writer.WriteEndElement()
@@ -312,7 +312,7 @@ Public Class HGM6120TD
             For Each ConfigItem As Config In BigConfig_3000.ConfigList
                 i += 1
                 writer.WriteStartElement("N" & Format(i, "0000"))
-                writer.WriteAttributeString("Value", CType(ConfigItem.IndataValue, UInteger))
+                writer.WriteAttributeString("Value", ConfigItem.IndataValue)
                 writer.WriteEndElement()
             Next
             writer.WriteEndElement()
@@ -321,7 +321,7 @@ Public Class HGM6120TD
             For Each ConfigItem As Config In BigConfig_2500.ConfigList
                 i += 1
                 writer.WriteStartElement("N" & Format(i, "0000"))
-                writer.WriteAttributeString("Value", CType(ConfigItem.IndataValue, UInteger))
+                writer.WriteAttributeString("Value", ConfigItem.IndataValue)
                 writer.WriteEndElement()
             Next
             writer.WriteEndElement()
@@ -334,7 +334,7 @@ Public Class HGM6120TD
             For Each ConfigItem As Config In BigConfig_GSM_2600.ConfigList
                 i += 1
                 writer.WriteStartElement("N" & Format(i, "0000"))
-                writer.WriteAttributeString("Value", CType(ConfigItem.IndataValue, UInteger))
+                writer.WriteAttributeString("Value", ConfigItem.IndataValue)
                 writer.WriteEndElement()
             Next
             writer.WriteEndElement()
@@ -344,7 +344,7 @@ Public Class HGM6120TD
             For Each ConfigItem As Config In BigConfig_2792.ConfigList
                 i += 1
                 writer.WriteStartElement("N" & Format(i, "0000"))
-                writer.WriteAttributeString("Value", CType(ConfigItem.IndataValue, UInteger))
+                writer.WriteAttributeString("Value", ConfigItem.IndataValue)
                 writer.WriteEndElement()
             Next
             writer.WriteEndElement()

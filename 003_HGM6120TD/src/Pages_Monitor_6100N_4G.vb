@@ -26,7 +26,7 @@ Public Class MonitorPage_6100N_4G
             Grid.Rows.Add(Page_6100N_4G.Lang({[Enum].GetName(GetType(Monitor), Items(i)), TW(i), E(i)}), "")
         Next
         BtnRead.Text = Page_6100N_4G.Lang({"读数据", "讀數據", "Read"})
-        BtnRead.Visible = (ComStyle = 4)
+        BtnRead.Visible = (ComStyle = pParaEnum.ETHERNET_CLIENT_MODBUS_RTU)
         AddHandler BtnRead.Click, AddressOf CloudRead
         AddHandler Load, Sub()
                              ComCmd.ReadMonitorData = True
@@ -170,7 +170,7 @@ Public Class AdjustPage_6100N_4G
         JZDataBuf = Values
         JZAddrBuf = New UInt16(0) {}
         ComCmd.WriteJZData = Base
-        If ComStyle = 4 Then
+        If ComStyle = pParaEnum.ETHERNET_CLIENT_MODBUS_RTU Then
             Cloud_RWData_6100N_4G.Cloud_Load_Pic = Busy
             Cloud_RWData_6100N_4G.Write_JZData()
             ShowValues()
@@ -249,7 +249,7 @@ Public Class Frm_Cloud
         Num(Config_2500.海拔2, "海拔2", "Altitude 2", 0, 65535)
         Num(Config_2500.历史数据间隔, "歷史數據間隔", "History Interval", 0, 3600, "s")
         Num(Config_2500.实时数据上传间隔, "實時數據上傳間隔", "Real-time Upload Interval", 0, 3600, "s")
-        If ComStyle = 4 Then
+        If ComStyle = pParaEnum.ETHERNET_CLIENT_MODBUS_RTU Then
             Dim busy As New PictureBox With {.Width = 24, .Height = 24, .Visible = False, .BackColor = Color.Gray}
             Dim read As New Button With {.Width = 220, .Text = Page_6100N_4G.Lang({"读监控数据", "讀監控數據", "Read Monitor Data"})}
             Panel.Controls.AddRange({read, busy})

@@ -157,7 +157,7 @@ Module WorkMain_6100N_4G
                 If RConfig = False Then Exit Sub
 
                 '判断控制器 模式  芯片版本
-                If PDVer_Date(ContrConfigName, RealTimeData(50), RealTimeData(79), RealTimeData(80), RealTimeData(81)) = False Then
+                If PDVer_Date(ContrConfigName, RealTimeData(Monitor.软件版本), RealTimeData(Monitor.发布年), RealTimeData(Monitor.发布月), RealTimeData(Monitor.发布日)) = False Then
                     ProgressBar.Visible = False
                     ProgressBar.Value = 0
                     RConfig = False
@@ -201,7 +201,7 @@ Module WorkMain_6100N_4G
 
 
                 '判断控制器 模式  芯片版本
-                If PDVer_Date(ContrConfigName, RealTimeData(50), RealTimeData(79), RealTimeData(80), RealTimeData(81)) = False Then
+                If PDVer_Date(ContrConfigName, RealTimeData(Monitor.软件版本), RealTimeData(Monitor.发布年), RealTimeData(Monitor.发布月), RealTimeData(Monitor.发布日)) = False Then
                     ProgressBar.Visible = False
                     ProgressBar.Value = 0
                     WConfig = False
@@ -354,7 +354,7 @@ Module WorkMain_6100N_4G
     Sub RestoreInitPassword()
         IFWriteContrPassword = False
         '#转成小端模式
-        BigConfig_1000.ConfigList(73).IndataValue = BigConfig_1000.ConfigList(73).InitValue
+        BigConfig_1000.ConfigList(Config_1000.口令).IndataValue = BigConfig_1000.ConfigList(Config_1000.口令).InitValue
     End Sub
 
 
