@@ -20,7 +20,7 @@ namespace HGM9X00
                 // ComStyle 4 is the cloud link: while it is selected the tick only drives a
                 // pending read or write of the configuration and does no polling or status
                 // display.
-                if (Common.ComStyle == 4)
+                if (Common.ComStyle == (int)Common.pParaEnum.ETHERNET_CLIENT_MODBUS_RTU)
                 {
                     this.ToolStripStatusLabel6.Visible = false;
                     if ((Common.ComCmd.RConfig) | (Common.ComCmd.WConfig))
@@ -97,7 +97,7 @@ namespace HGM9X00
                     Define.OtherContr = true;
                     if (Define.OtherContr)
                     {
-                        if (Common.ComStyle == 4)
+                        if (Common.ComStyle == (int)Common.pParaEnum.ETHERNET_CLIENT_MODBUS_RTU)
                         {
                             this.TmrMain.Interval = 200;
                         }
@@ -235,7 +235,7 @@ namespace HGM9X00
                             {
                                 this.TmrMain.Interval = (Define.ComCmd.ReadPLCDebugData ? 20 : 100);
                             }
-                            else if (Common.ComStyle == 4)
+                            else if (Common.ComStyle == (int)Common.pParaEnum.ETHERNET_CLIENT_MODBUS_RTU)
                             {
                                 this.TmrMain.Interval = 100;
                             }
@@ -410,7 +410,7 @@ namespace HGM9X00
             {
                 return;
             }
-            if(Common.ComStyle == 4)
+            if(Common.ComStyle == (int)Common.pParaEnum.ETHERNET_CLIENT_MODBUS_RTU)
             {
                 // StartTicks is stamped before the cloud request is sent, so the cloud code can
                 // measure elapsed time from this click.
@@ -558,7 +558,7 @@ namespace HGM9X00
             this.ToolStripProgressBar1.Visible = false;
             Common.CancelFlag = false;
             Define.CancelFlag = 1;
-            if (Common.ComStyle == 4)
+            if (Common.ComStyle == (int)Common.pParaEnum.ETHERNET_CLIENT_MODBUS_RTU)
             {
                 Mod_HTTP.StartTicks = DateAndTime.Now.Ticks;
                 // Over the cloud link, a read in progress also blocks a write, and only the
