@@ -19,7 +19,7 @@ trap 'kill $pids 2>/dev/null' EXIT
 for _ in $(seq 50); do [ -e "$run/ttyController" ] && break; sleep 0.1; done
 mono "$here/bin/Debug/net48/Stubs.exe" --pty "$run/ttyController" --http "$port" --model "$model" --id 1 &
 pids="$pids $!"
-cp -r "$top/002_HGM9X00/src/bin/Debug/net48" "$run/app"
+cp -r "$top/HGM9X00/bin/Debug/net48" "$run/app"
 set_setting() { sed -i "s#key=\"$1\" value=\"[^\"]*\"#key=\"$1\" value=\"$2\"#" "$run/app/HGM9X00.exe.config"; }
 set_setting Model "$model"
 set_setting Language "${LANG_CODE:-0}"
