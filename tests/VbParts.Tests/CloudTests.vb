@@ -1,5 +1,5 @@
 Imports SmartGen
-''' <summary>Cloud read, write, monitor read and calibration write, for TD (003) and T (001).</summary>
+''' <summary>Cloud read, write, monitor read and calibration write, for TD (HGM6120TD) and T (HGM6120).</summary>
 <Collection("link")>
 Public Class CloudTests
     <Fact>
